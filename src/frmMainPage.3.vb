@@ -249,19 +249,19 @@ Partial Public Class frmMainPage
                                 For Each fi In aryFi
                                     error_file_ind = 0
                                     Try
-                                        file_name = GetFileName(fi.ToString)
+                                        file_name = GetFileName(fi.Name)
                                         o_status.Items.Clear()
-                                        o_status.Items.Add("Processing Document:  " + fi.ToString)
-                                        mdp_log(product_id + ", Process Watch Folder", "Processing Document = " + fi.ToString + ".")
+                                        o_status.Items.Add("Processing Document:  " + fi.Name)
+                                        mdp_log(product_id + ", Process Watch Folder", "Processing Document = " + fi.Name + ".")
                                         o_status.Refresh()
                                         LBA_Ind = 0
                                         If InStr(LCase(file_name), "@" + i_site_id.Text + "-") > 0 Then
                                             LBA_Ind = -1
                                         End If
                                         If LBA_Ind = -1 Then
-                                            file_name = fi.ToString() + ".xml"
+                                            file_name = fi.Name + ".xml"
                                             If Dir(i_watch_folder.Text + "\" + LCase(GetFileNameWithoutExtension(file_name) + ".xml"), FileAttribute.Normal) = "" Then
-                                                temp_xml_file = GetFileName(fi.ToString) + ".xml"
+                                                temp_xml_file = GetFileName(fi.Name) + ".xml"
                                             Else
                                                 temp_xml_file = file_name
                                                 file_name = GetFileNameWithoutExtension(file_name)
@@ -480,23 +480,23 @@ Partial Public Class frmMainPage
                                                                 'update the file on the ftp site.
                                                                 mdp_log(product_id + ", Process Watch Folder", "ADDing Document.")
                                                                 Application.DoEvents()
-                                                                source_file = fi.Directory.ToString() + "\" + fi.ToString()
+                                                                source_file = fi.Directory.ToString() + "\" + fi.Name
 
                                                                 Select Case ftp_type
                                                                     Case "BOX"
-                                                                        storage_file_name = fi.ToString()
+                                                                        storage_file_name = fi.Name
                                                                     Case "HOSTMONSTER"
                                                                         If Len(storage_account_id) > 0 Then
                                                                             If storage_account_id.Substring(0, 1) = "/" Then
-                                                                                storage_file_name = storage_account_id + fi.ToString
+                                                                                storage_file_name = storage_account_id + fi.Name
                                                                             Else
-                                                                                storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                                storage_file_name = storage_account_id + "/" + fi.Name
                                                                             End If
                                                                         Else
-                                                                            storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                            storage_file_name = storage_account_id + "/" + fi.Name
                                                                         End If
                                                                     Case "RACKSPACE"
-                                                                        storage_file_name = fi.ToString
+                                                                        storage_file_name = fi.Name
                                                                 End Select
                                                                 ftp_exists = 0
                                                                 ftp_file_name = ""
@@ -507,7 +507,7 @@ Partial Public Class frmMainPage
                                                                         ' Verify that the file has been uploaded
                                                                         ftp_file_list = objFTP.GetTextDirListing(storage_account_id)
                                                                         If ftp_file_list <> "" Then
-                                                                            If InStr(LCase(ftp_file_list), LCase(fi.ToString)) > 0 Then
+                                                                            If InStr(LCase(ftp_file_list), LCase(fi.Name)) > 0 Then
                                                                                 ftp_exists = -1
                                                                                 mdp_log(product_id + ", Process Watch Folder", "(1)Document Upload for " + source_file + " is Confirmed.")
                                                                             Else
@@ -578,10 +578,10 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "insert into mdp_storage (site_id, file_name, file_size, location, file_extension, date_time_stamp) "
                                                                             sql_statement = sql_statement + "select "
                                                                             sql_statement = sql_statement + "'[SID]',"
-                                                                            sql_statement = sql_statement + "'" + fi.ToString() + "',"
+                                                                            sql_statement = sql_statement + "'" + fi.Name + "',"
                                                                             sql_statement = sql_statement + "'" & file_size & "',"
                                                                             sql_statement = sql_statement + "'" + ftp_type + "',"
-                                                                            sql_statement = sql_statement + "'" + GetExtension(fi.ToString).Replace(".", "") + "',"
+                                                                            sql_statement = sql_statement + "'" + GetExtension(fi.Name).Replace(".", "") + "',"
                                                                             sql_statement = sql_statement + "'" + Microsoft.VisualBasic.Now + "' "
                                                                             sql_statement = sql_statement + "where " & random_and_for_query()
                                                                             If log_sql_statements = -1 Then
@@ -1446,23 +1446,23 @@ Partial Public Class frmMainPage
                                                                 'update the file on the ftp site.
                                                                 mdp_log(product_id + ", Process Watch Folder", "UPDATEing Document.")
                                                                 Application.DoEvents()
-                                                                source_file = fi.Directory.ToString() + "\" + fi.ToString()
+                                                                source_file = fi.Directory.ToString() + "\" + fi.Name
 
                                                                 Select Case ftp_type
                                                                     Case "BOX"
-                                                                        storage_file_name = fi.ToString()
+                                                                        storage_file_name = fi.Name
                                                                     Case "HOSTMONSTER"
                                                                         If Len(storage_account_id) > 0 Then
                                                                             If storage_account_id.Substring(0, 1) = "/" Then
-                                                                                storage_file_name = storage_account_id + fi.ToString
+                                                                                storage_file_name = storage_account_id + fi.Name
                                                                             Else
-                                                                                storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                                storage_file_name = storage_account_id + "/" + fi.Name
                                                                             End If
                                                                         Else
-                                                                            storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                            storage_file_name = storage_account_id + "/" + fi.Name
                                                                         End If
                                                                     Case "RACKSPACE"
-                                                                        storage_file_name = fi.ToString
+                                                                        storage_file_name = fi.Name
                                                                 End Select
                                                                 ftp_exists = 0
                                                                 Select Case ftp_type
@@ -1474,7 +1474,7 @@ Partial Public Class frmMainPage
                                                                             ' Verify that the file has been uploaded
                                                                             ftp_file_list = objFTP.GetTextDirListing(storage_account_id)
                                                                             If ftp_file_list <> "" Then
-                                                                                If InStr(LCase(ftp_file_list), LCase(fi.ToString)) > 0 Then
+                                                                                If InStr(LCase(ftp_file_list), LCase(fi.Name)) > 0 Then
                                                                                     ftp_exists = -1
                                                                                     mdp_log(product_id + ", Process Watch Folder", "Document Upload for " + source_file + " is Confirmed.")
                                                                                 Else
@@ -1543,13 +1543,13 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "set "
                                                                         sql_statement = sql_statement + "file_size = '" & file_size & "',"
                                                                         sql_statement = sql_statement + "date_time_stamp = '" + Microsoft.VisualBasic.Now + "' "
-                                                                        sql_statement = sql_statement + "where site_id = '[SID]' and file_name = '" + fi.ToString + "' and " & _
+                                                                        sql_statement = sql_statement + "where site_id = '[SID]' and file_name = '" + fi.Name + "' and " & _
                                                                                 random_and_for_query()
                                                                         webdata_sql = sql_statement
                                                                         webdata.ShowDialog()
-                                                                        mdp_log(product_id + ", Process Watch Folder", "Document storage updated for document " + fi.ToString() + ", File Size = " + file_size.ToString + ".")
+                                                                        mdp_log(product_id + ", Process Watch Folder", "Document storage updated for document " + fi.Name + ", File Size = " + file_size.ToString + ".")
                                                                     Else
-                                                                        mdp_log(product_id + ", Process Watch Folder", "METAONLY, skipping document storage update for document " + fi.ToString() + ".")
+                                                                        mdp_log(product_id + ", Process Watch Folder", "METAONLY, skipping document storage update for document " + fi.Name + ".")
                                                                     End If
                                                                     mdp_log(product_id + ", Process Watch Folder", "Location Check 018.")
                                                                     'update the document's file date to the file date of the sub document too.
@@ -2366,19 +2366,19 @@ Partial Public Class frmMainPage
                                                                 If webdata_rowcnt > 0 Then
                                                                     Select Case ftp_type
                                                                         Case "BOX"
-                                                                            storage_file_name = fi.ToString()
+                                                                            storage_file_name = fi.Name
                                                                         Case "HOSTMONSTER"
                                                                             If Len(storage_account_id) > 0 Then
                                                                                 If storage_account_id.Substring(0, 1) = "/" Then
-                                                                                    storage_file_name = storage_account_id + fi.ToString
+                                                                                    storage_file_name = storage_account_id + fi.Name
                                                                                 Else
-                                                                                    storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                                    storage_file_name = storage_account_id + "/" + fi.Name
                                                                                 End If
                                                                             Else
-                                                                                storage_file_name = storage_account_id + "/" + fi.ToString
+                                                                                storage_file_name = storage_account_id + "/" + fi.Name
                                                                             End If
                                                                         Case "RACKSPACE"
-                                                                            storage_file_name = fi.ToString
+                                                                            storage_file_name = fi.Name
                                                                     End Select
 
                                                                     ftp_exists = 0
@@ -2403,9 +2403,9 @@ Partial Public Class frmMainPage
                                                                             storage_rackconnection.Authenticate()
 
                                                                             Dim delete_container As New CF_Container(storage_rackconnection, storage_cfclient, i_site_id.Text)
-                                                                            delete_container.DeleteObject(fi.ToString)
+                                                                            delete_container.DeleteObject(fi.Name)
 
-                                                                            mdp_log(product_id + ", Process Watch Folder", "Document Deleted:  " + fi.ToString + ".")
+                                                                            mdp_log(product_id + ", Process Watch Folder", "Document Deleted:  " + fi.Name + ".")
                                                                             Try
                                                                                 Dim objects As List(Of Dictionary(Of String, String)) = delete_container.GetObjectList(True)
                                                                                 For Each objects_name As Dictionary(Of String, String) In objects
@@ -2419,9 +2419,9 @@ Partial Public Class frmMainPage
                                                                                 ftp_exists = -1
                                                                             End Try
                                                                             If ftp_exists = -1 Then
-                                                                                mdp_log(product_id + ", Process Watch Folder", "Document Delete for " + fi.ToString + " is Confirmed.")
+                                                                                mdp_log(product_id + ", Process Watch Folder", "Document Delete for " + fi.Name + " is Confirmed.")
                                                                             Else
-                                                                                mdp_log(product_id + ", Process Watch Folder", "Document Delete Error for " + fi.ToString + ".")
+                                                                                mdp_log(product_id + ", Process Watch Folder", "Document Delete Error for " + fi.Name + ".")
                                                                             End If
                                                                     End Select
 
