@@ -1620,7 +1620,7 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "select "
                                                                         sql_statement = sql_statement + "'[SID]',"
                                                                         sql_statement = sql_statement + "'" + fi.Name + "',"
-                                                                        sql_statement = sql_statement + "'" & fi.Name.Length & "',"
+                                                                        sql_statement = sql_statement + "'" & fi.Length & "',"
                                                                         sql_statement = sql_statement + "'" & QueryFileSecurity(i_watch_folder.Text + "\" + fi.Name) & "',"
                                                                         sql_statement = sql_statement + "'" + category_name + "',"
                                                                         sql_statement = sql_statement + "'" + source_document_location + "',"
@@ -1670,7 +1670,7 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "from mdp_document "
                                                                         sql_statement = sql_statement + "where site_id = '[SID]' "
                                                                         sql_statement = sql_statement + "and file_name = '" + fi.Name + "' "
-                                                                        sql_statement = sql_statement + "and file_size = '" & fi.Name.Length & "' "
+                                                                        sql_statement = sql_statement + "and file_size = '" & fi.Length & "' "
                                                                         sql_statement = sql_statement + "and category_name = '" + category_name + "' "
                                                                         sql_statement = sql_statement + "and owner = '" & QueryFileSecurity(i_watch_folder.Text + "\" + fi.Name) & "' "
                                                                         sql_statement = sql_statement + "and " & random_and_for_query()
@@ -2408,9 +2408,10 @@ Partial Public Class frmMainPage
                                                                             mdp_log(product_id + ", Process Watch Folder", "Document Deleted:  " + fi.Name + ".")
                                                                             Try
                                                                                 Dim objects As List(Of Dictionary(Of String, String)) = delete_container.GetObjectList(True)
+                                                                                ftp_exists = -1
                                                                                 For Each objects_name As Dictionary(Of String, String) In objects
-                                                                                    If objects_name.Item("name") = GetFileName(source_file) Then
-                                                                                        ftp_exists = -1
+                                                                                    If objects_name.Item("name") = fi.Name Then
+                                                                                        ftp_exists = 0
                                                                                         Exit For
                                                                                     End If
                                                                                 Next
