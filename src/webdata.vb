@@ -4,7 +4,15 @@ Imports System.Xml
 
 Public Class webdata
 
-    Private Sub webdata_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub webdata_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        'COMMENTS: EACH SHOWDIALOG RUNS THE STATEMENT, THEN THE DIALOG CLOSES ITSELF.
+        If Me.Visible Then
+            Call run_query()
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+        End If
+    End Sub
+
+    Private Sub run_query()
         'COMMENTS: SEND WEBDATA_SQL WITH THE MAIN FORM'S SITE ID TO THE DATA SERVICE AND KEEP ITS ROWS.
         Dim request_values As New NameValueCollection
         Dim response_xml As New XmlDocument
@@ -37,10 +45,6 @@ Public Class webdata
             Call mdp_log(product_id & ", Web Data", "ERROR:  " & ex.Message & " / " & Replace(webdata_sql, "mdp_", "table_name_"))
         End Try
         webdata_parameters.Clear()
-    End Sub
-
-    Private Sub webdata_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        Me.Close()
     End Sub
 
 End Class

@@ -1,0 +1,115 @@
+Imports System.Collections.Specialized
+Imports System.Net
+Imports System.Reflection
+Imports System.Xml
+
+''' <summary>
+''' What the tests share: the program's own main form (its default instance, as Sub Main runs it),
+''' the site's database through the dbquery stand-in, the dialogs that the program opens and the
+''' opener that it hands pages and files to.
+''' </summary>
+Public Module support
+    Public Const site_id As String = "741852"
+    Public Const account_id As String = "A-741852"
+    Public Const user_id As String = "owner@example.com"
+    Public Const user_password As String = "pa'ss word"
+    Public Const stand_in_url As String = "http://localhost:7749/dbquery/dbquery_mdp.aspx"
+    Public ReadOnly config_file As String = Path.Combine(Application.StartupPath, "MDPDSconfig.xml")
+    Public ReadOnly log_file As String = Path.Combine(Application.StartupPath, "DShuttle.log")
+    Public ReadOnly work_folder As String = Path.Combine(Path.GetTempPath(), "dshuttle-tests")
+    Public ReadOnly opened_list As String = Path.Combine(work_folder, "opened.txt")
+
+    ''' <summary>Runs a statement on the stand-in's database and hands back its rows by column name.</summary>
+    Public Function db(ByVal sql As String) As List(Of Dictionary(Of String, String))
+        Dim rows As New List(Of Dictionary(Of String, String))
+        Dim answer As New XmlDocument
+        Using client As New WebClient
+            answer.LoadXml(Text.Encoding.UTF8.GetString(client.UploadValues(stand_in_url, New NameValueCollection From {{"sid", site_id}, {"sql", sql}})))
+        End Using
+        Dim names = answer.DocumentElement.SelectNodes("row").Cast(Of XmlNode).Take(1).SelectMany(Function(r) r.ChildNodes.Cast(Of XmlNode)).Select(Function(c) c.InnerText).ToList()
+        For Each row As XmlNode In answer.DocumentElement.SelectNodes("row").Cast(Of XmlNode).Skip(1)
+            rows.Add(names.Select(Function(n, i) New KeyValuePair(Of String, String)(n, row.ChildNodes(i).InnerText)).ToDictionary(Function(p) p.Key, Function(p) p.Value))
+        Next
+        Return rows
+    End Function
+
+    ''' <summary>Empties what the tests write, keeping the product and the SYSTEM view template, and adds the site and its owner.</summary>
+    Public Sub reset_site(Optional ByVal permission_level As String = "Administrator")
+        db("truncate obreren_account, obreren_user_account, obreren_site, mdp_site, mdp_product_license, mdp_license, " &
+           "mdp_user_message, mdp_client_folder, mdp_ftp, mdp_approval, mdp_storage, mdp_bandwidth_and_storage, mdp_document, " &
+           "mdp_document_meta, mdp_category, mdp_category_column, epe_email_messages")
+        db("delete from mdp_view where site_id <> 'SYSTEM'; delete from mdp_view_display where site_id <> 'SYSTEM'; " &
+           "delete from mdp_view_style where site_id <> 'SYSTEM'")
+        db("insert into obreren_account values ('" & account_id & "', '" & user_id & "')")
+        db("insert into obreren_user_account values ('" & user_id & "', '" & user_password.Replace("'", "''") & "', 'Ada', 'Owner', '" & account_id & "', '" & permission_level & "')")
+        db("insert into obreren_site values ('" & site_id & "', '" & account_id & "', 'Test Site')")
+        db("insert into mdp_site (site_id, account_id) values ('" & site_id & "', '" & account_id & "')")
+    End Sub
+
+    ''' <summary>The test's own licence: the stand-in ships none.</summary>
+    Public Sub add_licence(ByVal seats As Integer, Optional ByVal expiry As String = "2099-12-31")
+        db("insert into mdp_product_license values ('" & account_id & "', 'DSHUTTLE', 'STANDARD', " & seats & ", '" & expiry & "')")
+    End Sub
+
+    Public Function main_form() As DShuttle.frmMainPage
+        Return DShuttle.My.MyProject.Forms.frmMainPage
+    End Function
+
+    ''' <summary>Starts the program's main form afresh, as Sub Main does, with no saved accounts unless kept.</summary>
+    Public Function start_program(Optional ByVal keep_config As Boolean = False) As DShuttle.frmMainPage
+        If DShuttle.My.MyProject.Forms.frmMainPage IsNot Nothing Then
+            main_form().Dispose()
+            DShuttle.My.MyProject.Forms.frmMainPage = Nothing
+        End If
+        If Not keep_config Then File.Delete(config_file)
+        File.Delete(log_file)
+        DShuttle.webdata_functions.webdata_url = stand_in_url
+        main_form().Show()
+        Application.DoEvents()
+        Return main_form()
+    End Function
+
+    ''' <summary>Clicks a button or picture through its own Click event, as a user's click does.</summary>
+    Public Sub click(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Runs an action while answering each modal dialog it opens with the named button; hands back what they said.</summary>
+    Public Function answering(ByVal answer As String, ByVal action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim watch As New Timer With {.Interval = 200}
+        AddHandler watch.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If dialog.Modal AndAlso Not TypeOf dialog Is DShuttle.webdata Then
+                                           seen.Add(dialog_text(dialog))
+                                           Dim button = dialog.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+                                           If button IsNot Nothing Then button.PerformClick() Else dialog.Close()
+                                       End If
+                                   Next
+                               End Sub
+        watch.Start()
+        Try
+            action()
+        Finally
+            watch.Stop()
+            watch.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Function dialog_text(ByVal dialog As Form) As String
+        Dim message = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim text As String = dialog.GetType().Name & ": " & dialog.Text
+        If message IsNot Nothing Then text &= ": " & CStr(message.GetValue(dialog))
+        Return text & String.Concat(dialog.Controls.OfType(Of Label).Select(Function(l) ": " & l.Text))
+    End Function
+
+    ''' <summary>Logs in on the main form as a user would: site, e-mail and password typed, then the Login picture.</summary>
+    Public Function log_in(Optional ByVal password As String = user_password) As List(Of String)
+        Dim form = main_form()
+        form.i_site_id.Text = site_id
+        form.i_account_id.Text = user_id
+        form.i_account_password.Text = password
+        Return answering("OK", Sub() click(form.b_login_2))
+    End Function
+End Module
