@@ -1230,7 +1230,7 @@ Partial Public Class frmMainPage
                                                                                         forward_email_address = "5555550100@vtext.com"
                                                                                     End If
 
-                                                                                    support_message = "<font face='arial'>"
+                                                                                    support_message = "<font face=''arial''>"
                                                                                     support_message = support_message & "A new viewportal.example document view has been created as a result of uploading documents into a new category.<p />"
                                                                                     support_message = support_message & "You can use the link below to view the list of documents in this category/view.<p />"
                                                                                     support_message = support_message & "To get a full list of document views, you will need to log into your web site account and select the ''View List'' option.  This will allow you to display the ''Staging'' and ''Live'' versions of all views."
@@ -2143,7 +2143,7 @@ Partial Public Class frmMainPage
                                                                                     forward_email_address = "5555550100@vtext.com"
                                                                                 End If
 
-                                                                                support_message = "<font face='arial'>"
+                                                                                support_message = "<font face=''arial''>"
                                                                                 support_message = support_message & "A new viewportal.example document view has been created as a result of uploading documents into a new category.<p />"
                                                                                 support_message = support_message & "You can use the link below to view the list of documents in this category/view.<p />"
                                                                                 support_message = support_message & "To get a full list of document views, you will need to log into your web site account and select the ''View List'' option.  This will allow you to display the ''Staging'' and ''Live'' versions of all views."

@@ -1,8 +1,9 @@
 #!/usr/bin/env bash
-# Builds the program and its tests, then runs the tests under Mono and Xvfb against the stand-ins,
-# which must be running (stubs/dbquery/start.sh).
+# Builds the program and its tests, starts the FTP server of the HOSTMONSTER tests, then runs the
+# tests under Mono and Xvfb against the stand-ins (stubs/dbquery/start.sh must have run).
 set -e
 cd "$(dirname "$0")"
+ftp/start.sh
 dotnet build DShuttle.Tests -v q -nologo
 runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.16.3/tools)
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/nunit3-console.exe" \

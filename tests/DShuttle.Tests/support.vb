@@ -2,6 +2,7 @@ Imports System.Collections.Specialized
 Imports System.Net
 Imports System.Reflection
 Imports System.Xml
+Imports System.Xml.Linq
 
 ''' <summary>
 ''' What the tests share: the program's own main form (its default instance, as Sub Main runs it),
@@ -111,5 +112,63 @@ Public Module support
         form.i_account_id.Text = user_id
         form.i_account_password.Text = password
         Return answering("OK", Sub() click(form.b_login_2))
+    End Function
+End Module
+
+''' <summary>A site set up for processing documents: licence, watch folder of this computer and storage.</summary>
+Public Module documents
+    Public ReadOnly watch_folder As String = Path.Combine(work_folder, "watch")
+    Public ReadOnly cloud_root As String = Path.Combine(work_folder, "cloudfiles")
+    Public ReadOnly container As String = Path.Combine(cloud_root, site_id)
+
+    Public Function encrypt(ByVal text As String) As String
+        Return DShuttle.RijndaelSimple.Encrypt(text, DShuttle.RijndaelSimple.passPhrase, DShuttle.RijndaelSimple.saltValue, DShuttle.RijndaelSimple.hashAlgorithm,
+                                               DShuttle.RijndaelSimple.passwordIterations, DShuttle.RijndaelSimple.initVector, DShuttle.RijndaelSimple.keySize)
+    End Function
+
+    ''' <summary>Resets the site with a licence, a watch folder of this computer and, unless left out, RACKSPACE storage.</summary>
+    Public Sub set_up_documents(Optional ByVal storage As Boolean = True)
+        reset_site()
+        add_licence(1)
+        If Directory.Exists(work_folder) Then Directory.Delete(work_folder, True)
+        Directory.CreateDirectory(watch_folder)
+        Directory.CreateDirectory(container)
+        Environment.SetEnvironmentVariable("RACKSPACE_CLOUDFILES_ROOT", cloud_root)
+        db("insert into mdp_client_folder (site_id, computer_id, folder_type, client_application, folder, security_id) values ('" &
+           site_id & "', '" & Environment.MachineName & "', 'DOCUMENT', 'FSC', '" & watch_folder & "', '')")
+        If storage Then
+            db("insert into mdp_ftp (site_id, account_type, active, rackspace_userid, rackspace_api_key, rackspace_container) values ('" &
+               site_id & "', 'RACKSPACE', 'Y', '" & encrypt("cloud-user") & "', '" & encrypt("cloud-key") & "', '" & site_id & "')")
+        End If
+    End Sub
+
+    ''' <summary>Drops a document and its XML into the watch folder, as another program does.</summary>
+    Public Sub drop_document(ByVal name As String, ByVal content As String, ByVal category As String, ByVal process As String,
+                             Optional ByVal status As String = "READY", Optional ByVal title As String = "Title of ")
+        Dim file_name As String = name & "@" & site_id & "-1.txt"
+        File.WriteAllText(Path.Combine(watch_folder, file_name), content)
+        Dim xml As New XElement("Document",
+            New XElement("application", "FSC"), New XElement("site_id", site_id),
+            New XElement("user_id", encrypt(user_id)), New XElement("user_password", encrypt(user_password)),
+            New XElement("status", status), New XElement("approval_email_address", "approver@example.com"),
+            New XElement("file_name", file_name), New XElement("source", "C:\docs\" & name & ".txt"),
+            New XElement("category", category), New XElement("process", process),
+            New XElement("display_start", ""), New XElement("display_end", ""), New XElement("display", "Y"), New XElement("active", "Y"),
+            New XElement("meta", New XAttribute("displayname", "Title"), New XAttribute("staticname", "Title"), New XAttribute("content", title & name)),
+            New XElement("meta", New XAttribute("displayname", "Pages"), New XAttribute("staticname", "Pages"), New XAttribute("content", content.Length)))
+        xml.Save(Path.Combine(watch_folder, file_name & ".xml"))
+    End Sub
+
+    ''' <summary>Presses Process Documents on the logged-in main form; hands back the dialogs it showed.</summary>
+    Public Function process_documents() As List(Of String)
+        Return answering("OK", Sub() click(main_form().b_process_manual_2))
+    End Function
+
+    Public Function waiting() As String()
+        Return Directory.GetFiles(watch_folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
+    End Function
+
+    Public Function stored() As String()
+        Return Directory.GetFiles(container).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
     End Function
 End Module
