@@ -6,5 +6,9 @@ cd "$(dirname "$0")"
 ftp/start.sh
 dotnet build DShuttle.Tests -v q -nologo
 runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.16.3/tools)
+set +e
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner/nunit3-console.exe" \
-  DShuttle.Tests/bin/Debug/net48/DShuttle.Tests.dll --inprocess --noresult "$@"
+  DShuttle.Tests/bin/Debug/net48/DShuttle.Tests.dll --inprocess --noresult "$@" | tee /tmp/dshuttle-tests.out
+status=${PIPESTATUS[0]}
+sed -n 's/.*Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' /tmp/dshuttle-tests.out
+exit "$status"

@@ -62,9 +62,12 @@ Public Class licence_tests
         log_in()
         Dim form = main_form()
         Assert.That(form.o_tabs.TabPages.Cast(Of TabPage).Select(Function(t) t.Text), [Is].EqualTo({"Process Documents", "Web Site", "Login"}))
+        Assert.That(form.o_tabs.SelectedTab, [Is].SameAs(form.o_tabs_process_documents))
         Assert.That(form.i_name.Text, [Is].EqualTo("Owner, Ada"))
-        Assert.That(form.l_account_info.Visible And form.i_name.Visible And form.b_deactivate_2.Visible, [Is].True)
-        Assert.That(form.p_web_site_administrator.Visible, [Is].True)
+        form.o_tabs.SelectedTab = form.o_tabs_login
+        Assert.That({form.l_account_info.Visible, form.i_name.Visible, form.b_deactivate_2.Visible, form.b_deactivate_2_disabled.Visible}, [Is].EqualTo({True, True, True, False}))
+        form.o_tabs.SelectedTab = form.o_tabs_web_site
+        Assert.That({form.p_web_site_administrator.Visible, form.p_web_site_contributor.Visible}, [Is].EqualTo({True, False}))
         Dim seat = db("select * from mdp_license").Single()
         Assert.That({seat("account_id"), seat("computer_id"), seat("product_id"), seat("license_id")},
                     [Is].EqualTo({account_id, Environment.MachineName, "DSHUTTLE", Environment.UserName}))

@@ -57,13 +57,13 @@ Public Module support
     End Function
 
     ''' <summary>Starts the program's main form afresh, as Sub Main does, with no saved accounts unless kept.</summary>
-    Public Function start_program(Optional ByVal keep_config As Boolean = False) As DShuttle.frmMainPage
+    Public Function start_program(Optional ByVal keep_config As Boolean = False, Optional ByVal keep_log As Boolean = False) As DShuttle.frmMainPage
         If DShuttle.My.MyProject.Forms.frmMainPage IsNot Nothing Then
             main_form().Dispose()
             DShuttle.My.MyProject.Forms.frmMainPage = Nothing
         End If
         If Not keep_config Then File.Delete(config_file)
-        File.Delete(log_file)
+        If Not keep_log Then File.Delete(log_file)
         DShuttle.webdata_functions.webdata_url = stand_in_url
         main_form().Show()
         Application.DoEvents()
