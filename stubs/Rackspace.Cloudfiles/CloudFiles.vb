@@ -80,9 +80,12 @@ Namespace Rackspace.Cloudfiles
         End Sub
 
         Public Function GetObjectList(ByVal detailed As Boolean) As List(Of Dictionary(Of String, String))
+            'OBJECTS ARE LISTED IN NAME ORDER, AS AN OBJECT STORE LISTS THEM.
             Dim objects As New List(Of Dictionary(Of String, String))
+            Dim object_files As String() = Directory.GetFiles(folder)
             '-
-            For Each object_file As String In Directory.GetFiles(folder)
+            Array.Sort(object_files, StringComparer.Ordinal)
+            For Each object_file As String In object_files
                 objects.Add(New Dictionary(Of String, String) From {{"name", Path.GetFileName(object_file)}})
             Next
             Return objects

@@ -92,8 +92,10 @@ Public Class licence_tests
     End Sub
 
     <Test>
-    Public Sub deactivating_after_yes_frees_the_seat_and_hides_the_tabs()
+    Public Sub deactivating_after_yes_frees_the_seat_and_the_client_folder_and_hides_the_tabs()
         add_licence(1)
+        db("insert into mdp_client_folder (site_id, computer_id, folder_type, client_application, folder, security_id) values ('" &
+           site_id & "', '" & Environment.MachineName & "', 'DOCUMENT', 'DSHUTTLE', '/tmp', '" & Environment.UserName & "')")
         log_in()
         Dim form = main_form()
         answering("No", Sub() click(form.b_deactivate_2))
@@ -103,6 +105,7 @@ Public Class licence_tests
         Dim said = answering("Yes", Sub() click(form.b_deactivate_2))
         Assert.That(said.Single(), Does.Contain("Are you sure you want to deactivate this license?"))
         Assert.That(db("select * from mdp_license"), [Is].Empty)
+        Assert.That(db("select * from mdp_client_folder"), [Is].Empty)
         Assert.That(form.o_tabs.TabPages.Count, [Is].EqualTo(1))
         Assert.That(form.b_deactivate_2.Visible Or form.i_name.Visible, [Is].False)
     End Sub

@@ -8,6 +8,9 @@ Public Class program_tests
         Dim start As New ProcessStartInfo("mono", """" & program_file & """ " & arguments) With {.UseShellExecute = False}
         start.EnvironmentVariables("DSHUTTLE_WEBDATA_URL") = stand_in_url
         start.EnvironmentVariables("MONO_IOMAP") = "all"
+        For Each mono_log In {"MONO_LOG_LEVEL", "MONO_LOG_MASK", "MONO_LOG_DEST"}
+            start.EnvironmentVariables.Remove(mono_log)
+        Next
         File.Delete(program_log)
         Return Process.Start(start)
     End Function
@@ -43,19 +46,45 @@ Public Class program_tests
     <Test>
     Public Sub file_exit_ends_the_program()
         Using program = run("")
-            Dim window As String = ""
-            Dim give_up = Now.AddSeconds(60)
-            Do While window = "" And Now < give_up
-                Threading.Thread.Sleep(500)
-                window = xdotool("search --name ""Document Shuttle""").Trim()
-            Loop
-            window = window.Split(ControlChars.Lf)(0)
+            Dim window = find_window()
             xdotool("mousemove --window " & window & " 15 8 click 1")
             Threading.Thread.Sleep(1000)
             xdotool("mousemove --window " & window & " 25 28 click 1")
             Assert.That(program.WaitForExit(30000), [Is].True)
         End Using
     End Sub
+
+    <Test>
+    Public Sub a_newer_version_announced_with_a_lockout_stops_the_login_before_the_password_is_checked()
+        reset_site()
+        db("update mdp_product set version_major = 2")
+        db("insert into mdp_user_message (site_id, product_id, message, user_lockout) values ('SYSTEM', 'DSHUTTLE', 'Version 2.0', 'Y')")
+        Using program = run("")
+            Dim window = find_window()
+            For Each field In {New With {.x = 300, .y = 115, .text = site_id}, New With {.x = 400, .y = 142, .text = user_id}, New With {.x = 300, .y = 167, .text = user_password}}
+                xdotool("mousemove --window " & window & " " & field.x & " " & field.y & " click 1")
+                xdotool("type --delay 20 """ & field.text & """")
+            Next
+            xdotool("mousemove --window " & window & " 200 210 click 1")
+            Dim give_up = Now.AddSeconds(30)
+            Do Until File.ReadAllText(program_log).Contains("New version required") Or Now > give_up
+                Threading.Thread.Sleep(500)
+            Loop
+            program.Kill()
+        End Using
+        Assert.That(File.ReadAllText(program_log), Does.Contain("User Message  New version required before using this application again.").And.Not.Contain("Login  Routine Begin."))
+    End Sub
+
+    Private Function find_window() As String
+        Dim window As String = ""
+        Dim give_up = Now.AddSeconds(60)
+        Do While window = "" And Now < give_up
+            Threading.Thread.Sleep(500)
+            window = xdotool("search --name ""Document Shuttle""").Trim()
+        Loop
+        Threading.Thread.Sleep(1000)
+        Return window.Split(ControlChars.Lf)(0)
+    End Function
 
     Private Function xdotool(ByVal arguments As String) As String
         Using tool = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})

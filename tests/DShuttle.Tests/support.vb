@@ -40,7 +40,7 @@ Public Module support
            "mdp_user_message, mdp_client_folder, mdp_ftp, mdp_approval, mdp_storage, mdp_bandwidth_and_storage, mdp_document, " &
            "mdp_document_meta, mdp_category, mdp_category_column, epe_email_messages")
         db("delete from mdp_view where site_id <> 'SYSTEM'; delete from mdp_view_display where site_id <> 'SYSTEM'; " &
-           "delete from mdp_view_style where site_id <> 'SYSTEM'")
+           "delete from mdp_view_style where site_id <> 'SYSTEM'; update mdp_product set version_major = 1")
         db("insert into obreren_account values ('" & account_id & "', '" & user_id & "')")
         db("insert into obreren_user_account values ('" & user_id & "', '" & user_password.Replace("'", "''") & "', 'Ada', 'Owner', '" & account_id & "', '" & permission_level & "')")
         db("insert into obreren_site values ('" & site_id & "', '" & account_id & "', 'Test Site')")
@@ -103,6 +103,19 @@ Public Module support
         Dim text As String = dialog.GetType().Name & ": " & dialog.Text
         If message IsNot Nothing Then text &= ": " & CStr(message.GetValue(dialog))
         Return text & String.Concat(dialog.Controls.OfType(Of Label).Select(Function(l) ": " & l.Text))
+    End Function
+
+    ''' <summary>
+    ''' What the program last handed to the desktop's opener: Mono finds no opener here, and its process
+    ''' log (MONO_LOG_DEST, set by run.sh) records the page or file that it was asked to open.
+    ''' </summary>
+    Public Function last_opened() As String
+        Dim lines As String()
+        Using reader As New StreamReader(New FileStream(Environment.GetEnvironmentVariable("MONO_LOG_DEST"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            lines = reader.ReadToEnd().Split(ControlChars.Lf)
+        End Using
+        Dim request = lines.Last(Function(l) l.Contains("Couldn't find executable "))
+        Return request.Substring(request.IndexOf("executable ") + 11).Trim(""""c, ControlChars.Cr)
     End Function
 
     ''' <summary>Logs in on the main form as a user would: site, e-mail and password typed, then the Login picture.</summary>
