@@ -3,7 +3,7 @@
 # dshuttle / dshuttle-ftp, whose home /tmp/dshuttle-ftp/home is its root.
 set -e
 ftp=/tmp/dshuttle-ftp
-pgrep -f "pure-ftpd.*2121" >/dev/null && exit 0
+(exec 3<>/dev/tcp/127.0.0.1/2121) 2>/dev/null && exit 0
 mkdir -p "$ftp/home"
 chown nobody:nogroup "$ftp/home"
 rm -f "$ftp/passwd" "$ftp/passwd.pdb"
