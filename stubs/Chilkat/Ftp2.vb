@@ -35,7 +35,7 @@ Namespace Chilkat
             Return "ftp://" & Hostname & "/" & path.TrimStart("/"c)
         End Function
 
-        Private Function send(ByVal path As String, ByVal method As String) As FtpWebResponse
+        Private Function create_request(ByVal path As String, ByVal method As String) As FtpWebRequest
             Dim request As FtpWebRequest = CType(WebRequest.Create(remote_uri(path)), FtpWebRequest)
             '-
             If Not unlocked Then
@@ -46,7 +46,11 @@ Namespace Chilkat
             request.UseBinary = binary_mode
             request.UsePassive = True
             request.KeepAlive = False
-            Return CType(request.GetResponse(), FtpWebResponse)
+            Return request
+        End Function
+
+        Private Function send(ByVal path As String, ByVal method As String) As FtpWebResponse
+            Return CType(create_request(path, method).GetResponse(), FtpWebResponse)
         End Function
 
         Public Function Connect() As Boolean
@@ -72,18 +76,11 @@ Namespace Chilkat
         End Sub
 
         Public Function PutFile(ByVal local_path As String, ByVal remote_path As String) As Boolean
-            Dim request As FtpWebRequest = CType(WebRequest.Create(remote_uri(remote_path)), FtpWebRequest)
             Dim content As Byte()
             '-
             Try
-                If Not unlocked Then
-                    Return False
-                End If
                 content = File.ReadAllBytes(local_path)
-                request.Method = WebRequestMethods.Ftp.UploadFile
-                request.Credentials = New NetworkCredential(Username, Password)
-                request.UseBinary = binary_mode
-                request.KeepAlive = False
+                Dim request As FtpWebRequest = create_request(remote_path, WebRequestMethods.Ftp.UploadFile)
                 Using upload As Stream = request.GetRequestStream()
                     upload.Write(content, 0, content.Length)
                 End Using
