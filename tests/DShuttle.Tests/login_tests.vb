@@ -1,12 +1,18 @@
-''' <summary>Login against the dbquery stand-in, which grants no licence.</summary>
-<TestFixture>
-Public Class login_tests
+''' <summary>A fresh site and a fresh start of the program before each test.</summary>
+Public MustInherit Class fresh_site
 
     <SetUp>
     Public Sub set_up()
         reset_site()
         start_program()
     End Sub
+
+End Class
+
+''' <summary>Login against the dbquery stand-in, which grants no licence.</summary>
+<TestFixture>
+Public Class login_tests
+    Inherits fresh_site
 
     <Test>
     Public Sub login_without_licence_saves_the_account_encrypted_and_says_not_licensed()
@@ -49,12 +55,7 @@ End Class
 ''' <summary>The licence check at login, with licences that the tests insert themselves.</summary>
 <TestFixture>
 Public Class licence_tests
-
-    <SetUp>
-    Public Sub set_up()
-        reset_site()
-        start_program()
-    End Sub
+    Inherits fresh_site
 
     <Test>
     Public Sub a_free_seat_is_taken_and_the_login_shows_both_tabs_and_the_account()
