@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
 

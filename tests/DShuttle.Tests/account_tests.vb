@@ -21,9 +21,7 @@ Public Class account_tests
     Public Sub a_value_encrypted_with_the_shared_values_decrypts_to_itself()
         Dim secret = encrypt("site|user@example.com|pa'ss|/page")
         Assert.That(secret, Does.Not.Contain("user@example.com"))
-        Assert.That(DShuttle.RijndaelSimple.Decrypt(secret, DShuttle.RijndaelSimple.passPhrase, DShuttle.RijndaelSimple.saltValue, DShuttle.RijndaelSimple.hashAlgorithm,
-                                                    DShuttle.RijndaelSimple.passwordIterations, DShuttle.RijndaelSimple.initVector, DShuttle.RijndaelSimple.keySize),
-                    [Is].EqualTo("site|user@example.com|pa'ss|/page"))
+        Assert.That(decrypt(secret), [Is].EqualTo("site|user@example.com|pa'ss|/page"))
     End Sub
 
 End Class

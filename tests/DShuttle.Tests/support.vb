@@ -139,6 +139,11 @@ Public Module documents
                                                DShuttle.RijndaelSimple.passwordIterations, DShuttle.RijndaelSimple.initVector, DShuttle.RijndaelSimple.keySize)
     End Function
 
+    Public Function decrypt(ByVal text As String) As String
+        Return DShuttle.RijndaelSimple.Decrypt(text, DShuttle.RijndaelSimple.passPhrase, DShuttle.RijndaelSimple.saltValue, DShuttle.RijndaelSimple.hashAlgorithm,
+                                               DShuttle.RijndaelSimple.passwordIterations, DShuttle.RijndaelSimple.initVector, DShuttle.RijndaelSimple.keySize)
+    End Function
+
     ''' <summary>Resets the site with a licence, a watch folder of this computer and, unless left out, RACKSPACE storage.</summary>
     Public Sub set_up_documents(Optional ByVal storage As Boolean = True)
         reset_site()

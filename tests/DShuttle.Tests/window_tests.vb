@@ -61,10 +61,7 @@ Public Class window_tests
 
         Dim address = last_opened()
         Assert.That(address, Does.StartWith("http://localhost:7749/admin/autologin.aspx?"))
-        Assert.That(DShuttle.RijndaelSimple.Decrypt(address.Substring(address.IndexOf("?") + 1), DShuttle.RijndaelSimple.passPhrase, DShuttle.RijndaelSimple.saltValue,
-                                                    DShuttle.RijndaelSimple.hashAlgorithm, DShuttle.RijndaelSimple.passwordIterations, DShuttle.RijndaelSimple.initVector,
-                                                    DShuttle.RijndaelSimple.keySize),
-                    [Is].EqualTo(site_id & "|" & user_id & "|" & user_password & "|" & page))
+        Assert.That(decrypt(address.Substring(address.IndexOf("?") + 1)), [Is].EqualTo(site_id & "|" & user_id & "|" & user_password & "|" & page))
     End Sub
 
     <Test>
