@@ -53,7 +53,7 @@ Public Class ftp_tests
         process_documents()
         Assert.That(waiting(), [Is].Empty)
         Assert.That(Directory.GetFiles(ftp_home), [Is].Empty)
-        Assert.That(db("select * from mdp_document union all select * from mdp_document where false"), [Is].Empty)
+        Assert.That(db("select * from mdp_document"), [Is].Empty)
         Assert.That(db("select * from mdp_storage"), [Is].Empty)
     End Sub
 

@@ -18,7 +18,6 @@ Public Module support
     Public ReadOnly config_file As String = Path.Combine(Application.StartupPath, "MDPDSconfig.xml")
     Public ReadOnly log_file As String = Path.Combine(Application.StartupPath, "DShuttle.log")
     Public ReadOnly work_folder As String = Path.Combine(Path.GetTempPath(), "dshuttle-tests")
-    Public ReadOnly opened_list As String = Path.Combine(work_folder, "opened.txt")
 
     ''' <summary>Runs a statement on the stand-in's database and hands back its rows by column name.</summary>
     Public Function db(ByVal sql As String) As List(Of Dictionary(Of String, String))
