@@ -18,7 +18,7 @@ Module dbquery
     Sub Main()
         Dim listener As New HttpListener
         Dim connection_string As String = If(Environment.GetEnvironmentVariable("DBQUERY_CONNECTION"),
-                                              "Host=127.0.0.1;Port=55432;Username=postgres;Database=dshuttle")
+                                              "Host=127.0.0.1;Port=55432;Username=postgres;Database=dshuttle;Pooling=false")
         '-
         listener.Prefixes.Add("http://localhost:7749/dbquery/")
         listener.Start()
