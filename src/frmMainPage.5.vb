@@ -155,6 +155,7 @@ Partial Public Class frmMainPage
         ' Set the tabs but they are set to login last...They probably need to be validated again.
         o_tabs.TabPages.Remove(process_documents_tab)
         o_tabs.TabPages.Remove(web_site_tab)
+        o_tabs.Focus()
         o_tabs.TabPages.Remove(login_tab)
         o_tabs.TabPages.Add(login_tab)
 
@@ -367,6 +368,7 @@ Partial Public Class frmMainPage
                                     ' Set the tabs but they are set to login last...They probably need to be validated again.
                                     o_tabs.TabPages.Remove(process_documents_tab)
                                     o_tabs.TabPages.Remove(web_site_tab)
+                                    o_tabs.Focus()
                                     o_tabs.TabPages.Remove(login_tab)
                                     o_tabs.TabPages.Add(login_tab)
 
@@ -384,6 +386,7 @@ Partial Public Class frmMainPage
                                     ' Remove the regular tabs because they are coded to process last.
                                     o_tabs.TabPages.Remove(process_documents_tab)
                                     o_tabs.TabPages.Remove(web_site_tab)
+                                    o_tabs.Focus()
                                     o_tabs.TabPages.Remove(login_tab)
 
                                     o_tabs.TabPages.Add(process_documents_tab)

@@ -13,6 +13,7 @@ Public Class account_tests
 
         form = start_program(keep_config:=True)
         Assert.That(form.i_site_id.Items.Cast(Of String), [Is].EqualTo({site_id, "852963"}))
+        Assert.That(form.i_site_id.Focus(), [Is].True)
         form.i_site_id.SelectedIndex = 1
         Assert.That({form.i_account_id.Text, form.i_account_password.Text, form.l_site_name.Text}, [Is].EqualTo({user_id, user_password, "Second Site"}))
     End Sub

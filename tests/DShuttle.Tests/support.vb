@@ -117,12 +117,13 @@ Public Module support
         Return request.Substring(request.IndexOf("executable ") + 11).Trim(""""c, ControlChars.Cr)
     End Function
 
-    ''' <summary>Logs in on the main form as a user would: site, e-mail and password typed, then the Login picture.</summary>
+    ''' <summary>Logs in on the main form as a user would: site, e-mail and password typed, the cursor left in the password box, then the Login picture.</summary>
     Public Function log_in(Optional ByVal password As String = user_password) As List(Of String)
         Dim form = main_form()
         form.i_site_id.Text = site_id
         form.i_account_id.Text = user_id
         form.i_account_password.Text = password
+        Assert.That(form.i_account_password.Focus(), [Is].True)
         Return answering("OK", Sub() click(form.b_login_2))
     End Function
 End Module
