@@ -349,6 +349,7 @@ Partial Public Class frmMainPage
                                                     Next
                                                 Catch e As Exception
                                                     mdp_log(product_id + ", Process Watch Folder", "ERROR(1):  " + e.ToString + ".")
+                                                    document_status = ""
                                                 End Try
                                                 If document_status = "PENDING CATEGORY REVIEW" Then
                                                     mdp_log(product_id + ", Process Watch Folder", "Pending Category Review for '" + category_name + "' category.")
@@ -523,12 +524,15 @@ Partial Public Class frmMainPage
                                                                         storage_cfclient = New CF_Client()
                                                                         storage_rackconnection = New CF_Connection(storage_creds, storage_cfclient)
                                                                         storage_rackconnection.Authenticate()
-                                                                        Dim myStream As New System.IO.FileStream(source_file, FileMode.Open, FileAccess.Read)
                                                                         ' UPLOAD OBJECT TO THE CONTAINER
                                                                         Dim upload_container As New CF_Container(storage_rackconnection, storage_cfclient, storage_container)
-                                                                        Dim content As New CF_Object(storage_rackconnection, upload_container, storage_cfclient, IO.Path.GetFileName(source_file))
-                                                                        content.WriteFromFile(source_file)
-                                                                        myStream.Close()
+                                                                        Dim myStream As New System.IO.FileStream(source_file, FileMode.Open, FileAccess.Read)
+                                                                        Try
+                                                                            Dim content As New CF_Object(storage_rackconnection, upload_container, storage_cfclient, IO.Path.GetFileName(source_file))
+                                                                            content.WriteFromFile(source_file)
+                                                                        Finally
+                                                                            myStream.Close()
+                                                                        End Try
 
                                                                         mdp_log(product_id + ", Process Watch Folder", "Document Uploaded:  " + source_file + ".")
 
@@ -578,7 +582,7 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "insert into mdp_storage (site_id, file_name, file_size, location, file_extension, date_time_stamp) "
                                                                             sql_statement = sql_statement + "select "
                                                                             sql_statement = sql_statement + "'[SID]',"
-                                                                            sql_statement = sql_statement + "'" + fi.Name + "',"
+                                                                            sql_statement = sql_statement + "@file_name,"
                                                                             sql_statement = sql_statement + "'" & file_size & "',"
                                                                             sql_statement = sql_statement + "'" + ftp_type + "',"
                                                                             sql_statement = sql_statement + "'" + GetExtension(fi.Name).Replace(".", "") + "',"
@@ -587,6 +591,7 @@ Partial Public Class frmMainPage
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(18):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
                                                                             mdp_log(product_id + ", Process Watch Folder", "Location Check 035.")
@@ -695,7 +700,7 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "active) "
                                                                             sql_statement = sql_statement + "select "
                                                                             sql_statement = sql_statement + "'[SID]',"
-                                                                            sql_statement = sql_statement + "'" + fi.Name + "',"
+                                                                            sql_statement = sql_statement + "@file_name,"
                                                                             sql_statement = sql_statement + "'" & file_size & "',"
                                                                             sql_statement = sql_statement + "'" & fi.CreationTime & "',"
                                                                             sql_statement = sql_statement + "'" & QueryFileSecurity(i_watch_folder.Text + "\" + fi.Name) & "',"
@@ -742,6 +747,7 @@ Partial Public Class frmMainPage
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(21):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
 
@@ -770,6 +776,8 @@ Partial Public Class frmMainPage
                                                                             End Try
                                                                         End If
                                                                     Catch ex As Exception
+                                                                        error_file_ind = -1
+                                                                        mdp_log(product_id + ", Process Watch Folder", "ERROR(4h):  " + ex.ToString + " / FILE ERROR = TRUE.")
                                                                     End Try
 
                                                                     mdp_log(product_id + ", Process Watch Folder", "Location Check 039.")
@@ -835,7 +843,7 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "select "
                                                                             sql_statement = sql_statement + "'[SID]',"
                                                                             sql_statement = sql_statement + "" + mdp_document_row_id + ","
-                                                                            sql_statement = sql_statement + "'" + fi.Name + "',"
+                                                                            sql_statement = sql_statement + "@file_name,"
                                                                             sql_statement = sql_statement + "'" + xml_column_renamed + "',"
                                                                             sql_statement = sql_statement + "'" + xml_column_value + "',"
                                                                             sql_statement = sql_statement + "'Y',"
@@ -844,6 +852,7 @@ Partial Public Class frmMainPage
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(24):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
                                                                             sql_statement = ""
@@ -851,13 +860,14 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "from mdp_document_meta "
                                                                             sql_statement = sql_statement + "where site_id = '[SID]' "
                                                                             sql_statement = sql_statement + "and document_id = '" + mdp_document_row_id + "' "
-                                                                            sql_statement = sql_statement + "and file_name = '" + fi.Name + "'  "
+                                                                            sql_statement = sql_statement + "and file_name = @file_name  "
                                                                             sql_statement = sql_statement + "and column_name = '" + xml_column_renamed + "' "
                                                                             sql_statement = sql_statement + "and value like '" + xml_column_value + "' "
                                                                             sql_statement = sql_statement + "and " & random_and_for_query()
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(25):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
                                                                             mdp_log(product_id + ", Process Watch Folder", "Location Check 039C.")
@@ -1211,7 +1221,7 @@ Partial Public Class frmMainPage
                                                                                                                     "and " & random_and_for_query()
                                                                                     webdata_sql = sql_statement
                                                                                     webdata.ShowDialog()
-                                                                                    If webdata_rowcnt > 0 Then
+                                                                                    If webdata_rowcnt > 0 AndAlso webdata_fields(1, get_column_id("cnt")) > 0 Then
                                                                                         mdp_log(product_id + ", Process Watch Folder", "View style add successful.")
                                                                                         Exit For
                                                                                     Else
@@ -1495,15 +1505,18 @@ Partial Public Class frmMainPage
                                                                             storage_rackconnection = New CF_Connection(storage_creds, storage_cfclient)
                                                                             storage_rackconnection.Authenticate()
 
-                                                                            Dim update_container As New CF_Container(storage_rackconnection, storage_cfclient, i_site_id.Text)
+                                                                            Dim update_container As New CF_Container(storage_rackconnection, storage_cfclient, storage_container)
                                                                             Dim objectList As List(Of Dictionary(Of String, String)) = update_container.GetObjectList(True)
 
                                                                             Dim myStream As New System.IO.FileStream(source_file, FileMode.Open, FileAccess.Read)
 
                                                                             '   UPLOAD OBJECT TO THE CONTAINER
-                                                                            Dim content As New CF_Object(storage_rackconnection, update_container, storage_cfclient, IO.Path.GetFileName(source_file))
-                                                                            content.WriteFromFile(source_file)
-                                                                            myStream.Close()
+                                                                            Try
+                                                                                Dim content As New CF_Object(storage_rackconnection, update_container, storage_cfclient, IO.Path.GetFileName(source_file))
+                                                                                content.WriteFromFile(source_file)
+                                                                            Finally
+                                                                                myStream.Close()
+                                                                            End Try
 
                                                                             mdp_log(product_id + ", Process Watch Folder", "Document Uploaded:  " + source_file + ".")
                                                                             Try
@@ -1543,8 +1556,9 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "set "
                                                                         sql_statement = sql_statement + "file_size = '" & file_size & "',"
                                                                         sql_statement = sql_statement + "date_time_stamp = '" + Microsoft.VisualBasic.Now + "' "
-                                                                        sql_statement = sql_statement + "where site_id = '[SID]' and file_name = '" + fi.Name + "' and " & _
+                                                                        sql_statement = sql_statement + "where site_id = '[SID]' and file_name = @file_name and " & _
                                                                                 random_and_for_query()
+                                                                        webdata_parameters("file_name") = fi.Name
                                                                         webdata_sql = sql_statement
                                                                         webdata.ShowDialog()
                                                                         mdp_log(product_id + ", Process Watch Folder", "Document storage updated for document " + fi.Name + ", File Size = " + file_size.ToString + ".")
@@ -1619,7 +1633,7 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "active) "
                                                                         sql_statement = sql_statement + "select "
                                                                         sql_statement = sql_statement + "'[SID]',"
-                                                                        sql_statement = sql_statement + "'" + fi.Name + "',"
+                                                                        sql_statement = sql_statement + "@file_name,"
                                                                         sql_statement = sql_statement + "'" & fi.Length & "',"
                                                                         sql_statement = sql_statement + "'" & QueryFileSecurity(i_watch_folder.Text + "\" + fi.Name) & "',"
                                                                         sql_statement = sql_statement + "'" + category_name + "',"
@@ -1662,6 +1676,7 @@ Partial Public Class frmMainPage
                                                                         If log_sql_statements = -1 Then
                                                                             mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(43):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                         End If
+                                                                        webdata_parameters("file_name") = fi.Name
                                                                         webdata_sql = sql_statement
                                                                         webdata.ShowDialog()
 
@@ -1669,7 +1684,7 @@ Partial Public Class frmMainPage
                                                                         sql_statement = sql_statement + "SELECT count(*) as cnt,'[" + Microsoft.VisualBasic.Now + "]' as ROWDATE,'[ROWEND]' as ROWEND "
                                                                         sql_statement = sql_statement + "from mdp_document "
                                                                         sql_statement = sql_statement + "where site_id = '[SID]' "
-                                                                        sql_statement = sql_statement + "and file_name = '" + fi.Name + "' "
+                                                                        sql_statement = sql_statement + "and file_name = @file_name "
                                                                         sql_statement = sql_statement + "and file_size = '" & fi.Length & "' "
                                                                         sql_statement = sql_statement + "and category_name = '" + category_name + "' "
                                                                         sql_statement = sql_statement + "and owner = '" & QueryFileSecurity(i_watch_folder.Text + "\" + fi.Name) & "' "
@@ -1677,6 +1692,7 @@ Partial Public Class frmMainPage
                                                                         If log_sql_statements = -1 Then
                                                                             mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(44):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                         End If
+                                                                        webdata_parameters("file_name") = fi.Name
                                                                         webdata_sql = sql_statement
                                                                         webdata.ShowDialog()
                                                                         Try
@@ -1765,7 +1781,7 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "select "
                                                                             sql_statement = sql_statement + "'[SID]',"
                                                                             sql_statement = sql_statement + "" + mdp_document_row_id + ","
-                                                                            sql_statement = sql_statement + "'" + fi.Name + "',"
+                                                                            sql_statement = sql_statement + "@file_name,"
                                                                             sql_statement = sql_statement + "'" + xml_column_renamed + "',"
                                                                             sql_statement = sql_statement + "'" + xml_column_value + "',"
                                                                             sql_statement = sql_statement + "'Y',"
@@ -1774,6 +1790,7 @@ Partial Public Class frmMainPage
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(47):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
                                                                             sql_statement = ""
@@ -1781,13 +1798,14 @@ Partial Public Class frmMainPage
                                                                             sql_statement = sql_statement + "from mdp_document_meta "
                                                                             sql_statement = sql_statement + "where site_id = '[SID]' "
                                                                             sql_statement = sql_statement + "and document_id = '" + mdp_document_row_id + "' "
-                                                                            sql_statement = sql_statement + "and file_name = '" + fi.Name + "' "
+                                                                            sql_statement = sql_statement + "and file_name = @file_name "
                                                                             sql_statement = sql_statement + "and column_name = '" + xml_column_renamed + "' "
                                                                             sql_statement = sql_statement + "and value = '" + xml_column_value + "' "
                                                                             sql_statement = sql_statement + "and " & random_and_for_query()
                                                                             If log_sql_statements = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", ">>>>>QUERY(48):  " + Replace(sql_statement, "mdp_", "table_name_"))
                                                                             End If
+                                                                            webdata_parameters("file_name") = fi.Name
                                                                             webdata_sql = sql_statement
                                                                             webdata.ShowDialog()
                                                                             Try
@@ -2402,7 +2420,7 @@ Partial Public Class frmMainPage
                                                                             storage_rackconnection = New CF_Connection(storage_creds, storage_cfclient)
                                                                             storage_rackconnection.Authenticate()
 
-                                                                            Dim delete_container As New CF_Container(storage_rackconnection, storage_cfclient, i_site_id.Text)
+                                                                            Dim delete_container As New CF_Container(storage_rackconnection, storage_cfclient, storage_container)
                                                                             delete_container.DeleteObject(fi.Name)
 
                                                                             mdp_log(product_id + ", Process Watch Folder", "Document Deleted:  " + fi.Name + ".")
@@ -2416,8 +2434,9 @@ Partial Public Class frmMainPage
                                                                                     End If
                                                                                 Next
                                                                             Catch ex As Exception
-                                                                                mdp_log(product_id + ", Process Watch Folder", "ERROR(8):  " + ex.ToString + ".")
-                                                                                ftp_exists = -1
+                                                                                error_file_ind = -1
+                                                                                mdp_log(product_id + ", Process Watch Folder", "ERROR(8):  " + ex.ToString + " / FILE ERROR = TRUE.")
+                                                                                ftp_exists = 0
                                                                             End Try
                                                                             If ftp_exists = -1 Then
                                                                                 mdp_log(product_id + ", Process Watch Folder", "Document Delete for " + fi.Name + " is Confirmed.")
@@ -2517,6 +2536,7 @@ Partial Public Class frmMainPage
                         Case "HOSTMONSTER"
                             Dim file_name_list(100000) As String
                             ftp_file_list = objFTP.GetTextDirListing(storage_account_id)
+                            box_file_list = ""
                             Try
                                 file_name_list = Split(ftp_file_list, vbCrLf)
                                 For list_ML = 1 To 99999
@@ -2555,7 +2575,7 @@ Partial Public Class frmMainPage
                             storage_rackconnection = New CF_Connection(storage_creds, storage_cfclient)
                             storage_rackconnection.Authenticate()
 
-                            Dim storage_cfcontainer As New CF_Container(storage_rackconnection, storage_cfclient, i_site_id.Text)
+                            Dim storage_cfcontainer As New CF_Container(storage_rackconnection, storage_cfclient, storage_container)
                             Dim storage_objectList As List(Of Dictionary(Of String, String)) = storage_cfcontainer.GetObjectList(True)
 
                             box_file_list = ""

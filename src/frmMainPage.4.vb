@@ -38,19 +38,19 @@ Partial Public Class frmMainPage
 
 
         Catch ex As Exception
-
+            mdp_log(product_id & ", Get box File List", "ERROR:  " & ex.ToString)
         End Try
     End Sub
     Private Sub update_storage(ByVal site_id)
         Try
-            Dim existing_bytes As Integer
+            Dim existing_bytes As Long
             Dim sql As String = "select SUM(file_size) AS total_bytes," & "'[" & Now & "]' as ROWDATE,'[ROWEND]' FROM mdp_storage WHERE site_id = '[SID]' and " & random_and_for_query()
             webdata_sql = sql
             webdata.ShowDialog()
             If webdata_rowcnt > 0 Then
-                ' With no rows existing_bytes stays 0. Totals above 2,147,483,647 bytes make CInt
-                ' throw, and the whole update ends with nothing written.
-                existing_bytes = CInt(webdata_fields(1, get_column_id("total_bytes")))
+                ' With no rows existing_bytes stays 0. Totals are read as Long, so sites storing
+                ' more than 2,147,483,647 bytes are written too.
+                existing_bytes = CLng(webdata_fields(1, get_column_id("total_bytes")))
             End If
             ' The month has no leading zero, so March is written as 3, not 03. The update and
             ' insert build the key the same way and must stay matched.
@@ -59,8 +59,8 @@ Partial Public Class frmMainPage
             webdata_sql = sql
             webdata.ShowDialog()
             If webdata_rowcnt > 0 Then
-                Dim storage_database_bytes As Integer
-                storage_database_bytes = CInt(webdata_fields(1, get_column_id("storage")))
+                Dim storage_database_bytes As Long
+                storage_database_bytes = CLng(webdata_fields(1, get_column_id("storage")))
                 ' The stored figure for a month only grows; a smaller current total never
                 ' overwrites it.
                 If existing_bytes > storage_database_bytes Then
@@ -84,7 +84,7 @@ Partial Public Class frmMainPage
                 webdata.ShowDialog()
             End If
         Catch ex As Exception
-
+            mdp_log(product_id & ", Update Storage", "ERROR:  " & ex.ToString)
         End Try
 
     End Sub

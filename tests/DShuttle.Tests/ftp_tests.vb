@@ -55,6 +55,7 @@ Public Class ftp_tests
         Assert.That(Directory.GetFiles(ftp_home), [Is].Empty)
         Assert.That(db("select * from mdp_document"), [Is].Empty)
         Assert.That(db("select * from mdp_storage"), [Is].Empty)
+        Assert.That(db("select current_file_list from mdp_site").Single()("current_file_list"), [Is].Empty)
     End Sub
 
 End Class

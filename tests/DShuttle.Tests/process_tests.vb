@@ -92,6 +92,62 @@ Public Class process_tests
     End Sub
 
     <Test>
+    Public Sub a_container_not_named_after_the_site_takes_the_update_the_delete_and_gives_the_file_list()
+        Dim documents_container As String = Path.Combine(cloud_root, "documents")
+        Directory.CreateDirectory(documents_container)
+        db("update mdp_ftp set rackspace_container = 'documents'")
+        drop_document("alpha", "first document", category, "ADD")
+        process_documents()
+        Assert.That(rows("mdp_site").Single()("current_file_list"), [Is].EqualTo("'alpha@" & site_id & "-1.txt'"))
+
+        drop_document("alpha", "first document, revised", category, "UPDATE")
+        process_documents()
+        Assert.That(File.ReadAllText(Path.Combine(documents_container, "alpha@" & site_id & "-1.txt")), [Is].EqualTo("first document, revised"))
+        Assert.That(stored(), [Is].Empty)
+
+        drop_document("alpha", "first document, revised", category, "DELETE")
+        process_documents()
+        Assert.That(Directory.GetFiles(documents_container), [Is].Empty)
+        Assert.That(rows("mdp_document"), [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub a_document_whose_xml_does_not_load_stays_and_takes_no_values_of_the_document_before()
+        drop_document("alpha", "first document", category, "ADD")
+        File.WriteAllText(Path.Combine(watch_folder, "beta@" & site_id & "-1.txt"), "second document")
+        File.WriteAllText(Path.Combine(watch_folder, "beta@" & site_id & "-1.txt.xml"), "<Document><status>READY")
+        process_documents()
+
+        Assert.That(waiting(), [Is].EqualTo({"beta@" & site_id & "-1.txt", "beta@" & site_id & "-1.txt.xml"}))
+        Assert.That(stored(), [Is].EqualTo({"alpha@" & site_id & "-1.txt"}))
+        Assert.That(rows("mdp_document").Select(Function(r) r("file_name")), [Is].EqualTo({"alpha@" & site_id & "-1.txt"}))
+    End Sub
+
+    <Test>
+    Public Sub a_document_whose_storage_record_can_not_be_checked_stays_in_the_folder()
+        'THE SERVICE FAILS EACH STATEMENT THAT READS A STORAGE ROW.
+        db("alter table mdp_storage rename to mdp_storage_rows; create function service_failure(name text) returns boolean language plpgsql as " &
+           "$$ begin raise exception 'service failure'; end $$; create view mdp_storage as select * from mdp_storage_rows where service_failure(file_name)")
+        drop_document("alpha", "first document", category, "ADD")
+        Try
+            process_documents()
+        Finally
+            db("drop view mdp_storage; drop function service_failure; alter table mdp_storage_rows rename to mdp_storage")
+        End Try
+
+        Assert.That(waiting().Length, [Is].EqualTo(2))
+    End Sub
+
+    <Test>
+    Public Sub storage_totals_past_two_gigabytes_are_written()
+        db("insert into mdp_storage (site_id, file_name, file_size) values ('" & site_id & "', 'archive.iso', 3000000000)")
+        drop_document("alpha", "first document", category, "ADD")
+        process_documents()
+
+        Assert.That(rows("mdp_bandwidth_and_storage").Single()("storage"), [Is].EqualTo("3000000014"))
+    End Sub
+
+    <Test>
     Public Sub a_document_pending_approval_waits_for_its_approval_and_then_runs()
         drop_document("alpha", "first document", category, "ADD", status:="PENDING APPROVAL")
         process_documents()
