@@ -431,7 +431,7 @@ Partial Public Class frmMainPage
                             ' Display an error transaction.
                             mdp_log(product_id & ", Login", "Invalid login.")
 
-                            If Command() = "" Then MsgBox("Invalid login.  Please check your account credentials and try again.", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical + MsgBoxStyle.Question, "Invalid Credentials")
+                            If Command() = "" Then MsgBox("Invalid login.  Please check your account credentials and try again.", MsgBoxStyle.SystemModal + MsgBoxStyle.Critical, "Invalid Credentials")
                             l_account_info.Visible = False
                             l_name.Visible = False
                             i_name.Visible = False

@@ -20,7 +20,6 @@ Partial Public Class frmMainPage
         Dim rowcnt As Integer
         For rowcnt = 1 To webdata_rowcnt - 1
             a_user_message = webdata_fields(rowcnt, get_column_id("message"))
-            log_message = a_user_message
             user_lockout = webdata_fields(rowcnt, get_column_id("user_lockout"))
             site_id = webdata_fields(rowcnt, get_column_id("site_id"))
             a_user_id = webdata_fields(rowcnt, get_column_id("user_id"))
@@ -53,6 +52,7 @@ Partial Public Class frmMainPage
                     'remove the message
                     message_sql = "update mdp_user_message set active = 'N' "
                     message_sql = message_sql & "where site_id = '[SID]' "
+                    message_sql = message_sql & "and product_id = '' and repeating <> 'Y' "
                     message_sql = message_sql & "and " & random_and_for_query()
                     webdata_sql = message_sql
                     webdata.ShowDialog()
@@ -93,7 +93,7 @@ Partial Public Class frmMainPage
             message_sql = message_sql & " order by site_id desc"
             message_sql = "SELECT dbo.mdp_product.product_name, dbo.mdp_product.version_major, dbo.mdp_product.version_minor, dbo.mdp_product.version_revision, dbo.mdp_product.release_date, dbo.mdp_product.release_type, dbo.mdp_product.active,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
             message_sql = message_sql & "FROM dbo.mdp_user_message INNER JOIN dbo.mdp_product ON dbo.mdp_user_message.product_id = dbo.mdp_product.product_id "
-            message_sql = message_sql & "WHERE     (dbo.mdp_product.active = 'Y') and "
+            message_sql = message_sql & "WHERE     (dbo.mdp_product.product_id = 'DSHUTTLE') and (dbo.mdp_product.active = 'Y') and "
             message_sql = message_sql & random_and_for_query()
             webdata_sql = message_sql
             webdata.ShowDialog()
@@ -105,7 +105,7 @@ Partial Public Class frmMainPage
 
             If My.Application.Info.Version.Major < new_major Then
                 version_lockout = -1
-            ElseIf My.Application.Info.Version.Minor < new_minor Then
+            ElseIf My.Application.Info.Version.Major = new_major And My.Application.Info.Version.Minor < new_minor Then
                 version_lockout = -1
             End If
 
@@ -203,7 +203,7 @@ Partial Public Class frmMainPage
                     System.Diagnostics.Process.Start("""http://www.PriveLio.com/sendpw.aspx?b_submit=Y&email_address=" & Uri.EscapeDataString(i_account_id.Text) & """")
                 End If
             Else
-                MsgBox("To request your password, you must enter a valid PriveLio email Address.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal + MsgBoxStyle.Question, "Email Address Required")
+                MsgBox("To request your password, you must enter a valid PriveLio email Address.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Email Address Required")
             End If
         Else
             MsgBox("In development mode.")

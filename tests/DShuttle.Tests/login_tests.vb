@@ -36,9 +36,11 @@ Public Class login_tests
 
     <Test>
     Public Sub a_service_message_for_the_site_is_shown_once_then_set_inactive()
+        db("insert into mdp_user_message (site_id, message, repeating) values ('" & site_id & "', 'Every day', 'Y')")
+        db("insert into mdp_user_message (site_id, product_id, message) values ('" & site_id & "', 'DSHUTTLE', 'Version 1.0')")
         db("insert into mdp_user_message (site_id, message) values ('" & site_id & "', 'Maintenance tonight')")
         log_in()
-        Assert.That(db("select active from mdp_user_message").Single()("active"), [Is].EqualTo("N"))
+        Assert.That(db("select active from mdp_user_message order by row_id").Select(Function(r) r("active")), [Is].EqualTo({"Y", "Y", "N"}))
         Assert.That(File.ReadAllText(log_file), Does.Contain("Login  Routine Begin."))
     End Sub
 

@@ -59,6 +59,21 @@ Public Class program_tests
         reset_site()
         db("update mdp_product set version_major = 2")
         db("insert into mdp_user_message (site_id, product_id, message, user_lockout) values ('SYSTEM', 'DSHUTTLE', 'Version 2.0', 'Y')")
+        Assert.That(log_in_through_the_window("New version required"),
+                    Does.Contain("User Message  New version required before using this application again.").And.Not.Contain("Login  Routine Begin."))
+    End Sub
+
+    <Test>
+    Public Sub a_newer_version_of_another_product_does_not_stop_the_login()
+        reset_site()
+        db("insert into mdp_product values ('OTHER', 'Other Product', 2, 0, 0, '2026-12-15', 'RELEASE', 'Y')")
+        db("insert into mdp_user_message (site_id, product_id, message, user_lockout) values ('SYSTEM', 'OTHER', 'Other 2.0', 'Y')")
+        db("insert into mdp_user_message (site_id, product_id, message, user_lockout) values ('SYSTEM', 'DSHUTTLE', 'Version 1.0', 'Y')")
+        Assert.That(log_in_through_the_window("Login  Routine Begin."), Does.Contain("Login  Routine Begin.").And.Not.Contain("New version required"))
+    End Sub
+
+    ''' <summary>Starts the program, types the site, e-mail and password into its fields and clicks the Login picture; hands back the log once it holds the awaited text.</summary>
+    Private Function log_in_through_the_window(ByVal awaited As String) As String
         Using program = run("")
             Dim window = find_window()
             For Each field In {New With {.x = 300, .y = 115, .text = site_id}, New With {.x = 400, .y = 142, .text = user_id}, New With {.x = 300, .y = 167, .text = user_password}}
@@ -67,13 +82,13 @@ Public Class program_tests
             Next
             xdotool("mousemove --window " & window & " 200 210 click 1")
             Dim give_up = Now.AddSeconds(30)
-            Do Until File.ReadAllText(program_log).Contains("New version required") Or Now > give_up
+            Do Until File.ReadAllText(program_log).Contains(awaited) Or Now > give_up
                 Threading.Thread.Sleep(500)
             Loop
             program.Kill()
         End Using
-        Assert.That(File.ReadAllText(program_log), Does.Contain("User Message  New version required before using this application again.").And.Not.Contain("Login  Routine Begin."))
-    End Sub
+        Return File.ReadAllText(program_log)
+    End Function
 
     Private Function find_window() As String
         Dim window As String = ""

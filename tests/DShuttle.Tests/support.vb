@@ -39,7 +39,7 @@ Public Module support
            "mdp_user_message, mdp_client_folder, mdp_ftp, mdp_approval, mdp_storage, mdp_bandwidth_and_storage, mdp_document, " &
            "mdp_document_meta, mdp_category, mdp_category_column, epe_email_messages")
         db("delete from mdp_view where site_id <> 'SYSTEM'; delete from mdp_view_display where site_id <> 'SYSTEM'; " &
-           "delete from mdp_view_style where site_id <> 'SYSTEM'; update mdp_product set version_major = 1")
+           "delete from mdp_view_style where site_id <> 'SYSTEM'; delete from mdp_product where product_id <> 'DSHUTTLE'; update mdp_product set version_major = 1")
         db("insert into obreren_account values ('" & account_id & "', '" & user_id & "')")
         db("insert into obreren_user_account values ('" & user_id & "', '" & user_password.Replace("'", "''") & "', 'Ada', 'Owner', '" & account_id & "', '" & permission_level & "')")
         db("insert into obreren_site values ('" & site_id & "', '" & account_id & "', 'Test Site')")
