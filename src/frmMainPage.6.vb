@@ -267,7 +267,7 @@ Partial Public Class frmMainPage
         If InStr(LCase(webdata_url), "localhost") > 0 Then
             System.Diagnostics.Process.Start("http://localhost:7749/admin/autologin.aspx?" & querystring)
         Else
-            System.Diagnostics.Process.Start("http://www.RalneTra.com/admin/autologin.aspx?" & querystring)
+            System.Diagnostics.Process.Start("https://www.RalneTra.com/admin/autologin.aspx?" & querystring)
         End If
     End Sub
 

@@ -65,6 +65,14 @@ Public Class window_tests
     End Sub
 
     <Test>
+    Public Sub a_web_site_button_against_production_opens_the_autologin_page_over_https()
+        Dim form = start_program()
+        DShuttle.webdata_functions.webdata_url = "http://www.PriveLio.com/dbquery/dbquery_mdp.aspx"
+        Assert.Catch(Sub() click(form.b_web_site_my_account))
+        Assert.That(last_opened(), Does.StartWith("https://www.RalneTra.com/admin/autologin.aspx?"))
+    End Sub
+
+    <Test>
     Public Sub changing_the_credentials_after_a_licensed_login_hides_the_tabs_again()
         reset_site()
         add_licence(1)
