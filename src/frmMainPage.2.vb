@@ -166,7 +166,7 @@ Partial Public Class frmMainPage
         End If
         '-
         If InStr(Command(), "/SC") > 0 And _
-            InStr(Command(), "/S") > 0 Then
+            InStr(Command(), "/S=") > 0 Then
             If cmd_user_id <> "" And _
                 cmd_password <> "" And _
                 cmd_site_id <> "" Then
@@ -181,9 +181,7 @@ Partial Public Class frmMainPage
                 Call login()
                 Call obreren_log("DShuttle, Application Load", "Return from Login.")
             Else
-                If Command() = "" Then
-                    Call obreren_log("DShuttle, Application Load", "ERROR:  Invalid security access to 'Document Shuttle Application'.  If the problem continues, please contact support@ixsavik.com or create a Support Ticket via your web site account.")
-                End If
+                Call obreren_log("DShuttle, Application Load", "ERROR:  Invalid security access to 'Document Shuttle Application'.  If the problem continues, please contact support@ixsavik.com or create a Support Ticket via your web site account.")
             End If
             Call obreren_log("DShuttle, APPLICATION END", "====================================================================================================")
             End
