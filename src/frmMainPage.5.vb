@@ -66,12 +66,13 @@ Partial Public Class frmMainPage
                             i_watch_folder.Text = webdata_fields(1, get_column_id("folder"))
                         Else
                             ' If the site_id was not found then default to the watch folder in the xml configuration file.
-                            i_watch_folder.Text = DS_XML_Node.ChildNodes.Item(x).InnerText
+                            i_watch_folder.Text = DS_XML_Node.SelectSingleNode("Watch_Folder")?.InnerText
                         End If
                     End If
                 Next
             Next
         Catch ex As Exception
+            mdp_log(product_id & ", Read Configuration", "ERROR:  " & ex.ToString)
         End Try
     End Sub
 
@@ -347,7 +348,7 @@ Partial Public Class frmMainPage
                                             ' the new node.
                                             new_root_node = DS_XML.DocumentElement
 
-                                            DS_XML_Node.InsertAfter(xe_sitename_node, DS_XML_Node.ChildNodes.Item(DS_XML_Node.ChildNodes.Count()))
+                                            DS_XML_Node.InsertAfter(xe_sitename_node, DS_XML_Node.ChildNodes.Item(DS_XML_Node.ChildNodes.Count() - 1))
                                         End If
                                     End If
                                 Next
