@@ -205,34 +205,34 @@ Partial Public Class frmMainPage
     Private Sub create_menu()
         'BUILD APPLICATION MAIN MENU.
         Dim mMain As New MainMenu
-        Dim miHelp As New MenuItem, miSubHelp As New MenuItem
+        Dim miHelpContents As New MenuItem, miAbout As New MenuItem
         Dim miFile As New MenuItem("&File")
         Dim miExit As New MenuItem
-        Dim miDemo As New MenuItem("&Help")
+        Dim miHelp As New MenuItem("&Help")
         '-
         mMain.MenuItems.Add(miFile)
-        mMain.MenuItems.Add(miDemo)
+        mMain.MenuItems.Add(miHelp)
         '-
         miExit.Text = "E&xit"
         miFile.MenuItems.Add(miExit)
         '-
         AddHandler miExit.Click, AddressOf menuFile_Click
         '-
-        miHelp.Text = "&Help Contents"
-        miDemo.MenuItems.Add(miHelp)
+        miHelpContents.Text = "&Help Contents"
+        miHelp.MenuItems.Add(miHelpContents)
         '-
-        AddHandler miHelp.Click, AddressOf menuHelp_Click
+        AddHandler miHelpContents.Click, AddressOf menuHelp_Click
         '-
-        miSubHelp.Text = "&About"
-        miDemo.MenuItems.Add(miSubHelp)
+        miAbout.Text = "&About"
+        miHelp.MenuItems.Add(miAbout)
         '-
-        AddHandler miSubHelp.Click, AddressOf menuHelp_Click
+        AddHandler miAbout.Click, AddressOf menuHelp_Click
         '-
         Menu = mMain
     End Sub
 
     Private Sub menuFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim selected As String = sender.text.ToString
+        Dim selected As String = sender.Text
         Select Case selected
             Case "E&xit"
                 End
@@ -240,15 +240,15 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub menuHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim selected As String = sender.text.ToString
+        Dim selected As String = sender.Text
         Select Case selected
             Case "&Help Contents"
-                Dim bye As System.Diagnostics.Process
+                Dim help_process As System.Diagnostics.Process
                 Try
-                    bye = New System.Diagnostics.Process
-                    bye.StartInfo.FileName = "DSHelp.pdf"
-                    bye.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-                    bye.Start()
+                    help_process = New System.Diagnostics.Process
+                    help_process.StartInfo.FileName = "DSHelp.pdf"
+                    help_process.StartInfo.WindowStyle = ProcessWindowStyle.Normal
+                    help_process.Start()
                 Catch
                     MsgBox("There is a problem loading the PDF help file.  This may be due " & _
                            "to the fact that Adobe Acrobat Reader is not installed.  Please select " & _
