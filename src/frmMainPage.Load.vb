@@ -29,8 +29,8 @@ Partial Public Class frmMainPage
         Call obreren_log("DShuttle, APPLICATION VERSION", Application.ProductVersion)
         '-
         With Me
-            .Left = (CDbl(SystemInformation.PrimaryMonitorSize.Width.ToString) / 2) - (Me.Width / 2)
-            .Top = (CDbl(SystemInformation.PrimaryMonitorSize.Height.ToString) / 2) - (Me.Height / 2)
+            .Left = (SystemInformation.PrimaryMonitorSize.Width / 2) - (Me.Width / 2)
+            .Top = (SystemInformation.PrimaryMonitorSize.Height / 2) - (Me.Height / 2)
         End With
         Me.Text = My.Application.Info.Title
         process_documents_tab = o_tabs.TabPages(0)
@@ -147,13 +147,13 @@ Partial Public Class frmMainPage
                 webdata_sql = select_query
                 webdata.ShowDialog()
                 If webdata_rowcnt > 0 Then
-                    i_account_id.Text = CStr(webdata_fields(1, webdata_functions.get_column_id("user_id")))
+                    i_account_id.Text = webdata_fields(1, webdata_functions.get_column_id("user_id"))
                     cmd_user_id = i_account_id.Text
                     '-
                     'DEBUGGING.
                     Call obreren_log("DShuttle, Application Load", "Batch Userid = " & cmd_user_id)
                     '-
-                    i_account_password.Text = CStr(webdata_fields(1, webdata_functions.get_column_id("password")))
+                    i_account_password.Text = webdata_fields(1, webdata_functions.get_column_id("password"))
                     cmd_password = i_account_password.Text
                 End If
             Else
@@ -190,7 +190,7 @@ Partial Public Class frmMainPage
         o_tabs.TabPages.Remove(process_documents_tab)
         o_tabs.TabPages.Remove(web_site_tab)
         For i = 15 To 60
-            i_monitor_interval.Items.Add(CStr(i) & " Minutes")
+            i_monitor_interval.Items.Add(i & " Minutes")
         Next i
         '-
         i_monitor_interval.SelectedIndex = 0
@@ -288,18 +288,18 @@ Partial Public Class frmMainPage
                 watch_folder = ""
                 '-
                 For cnode = 0 To a_xmlnode.ChildNodes.Count - 1
-                    Debug.Print(a_xmlnode.ChildNodes.Item(cnode).Name.ToString & " - " & a_xmlnode.ChildNodes.Item(cnode).InnerText)
+                    Debug.Print(a_xmlnode.ChildNodes.Item(cnode).Name & " - " & a_xmlnode.ChildNodes.Item(cnode).InnerText)
                     '-
-                    If a_xmlnode.ChildNodes.Item(cnode).Name.ToString = "Site_ID" Then
+                    If a_xmlnode.ChildNodes.Item(cnode).Name = "Site_ID" Then
                         sid = a_xmlnode.ChildNodes.Item(cnode).InnerText
                     End If
-                    If a_xmlnode.ChildNodes.Item(cnode).Name.ToString = "User_ID" Then
+                    If a_xmlnode.ChildNodes.Item(cnode).Name = "User_ID" Then
                         user_id = a_xmlnode.ChildNodes.Item(cnode).InnerText
                     End If
-                    If a_xmlnode.ChildNodes.Item(cnode).Name.ToString = "User_Password" Then
+                    If a_xmlnode.ChildNodes.Item(cnode).Name = "User_Password" Then
                         password = a_xmlnode.ChildNodes.Item(cnode).InnerText
                     End If
-                    If a_xmlnode.ChildNodes.Item(cnode).Name.ToString = "Watch_Folder" Then
+                    If a_xmlnode.ChildNodes.Item(cnode).Name = "Watch_Folder" Then
                         watch_folder = a_xmlnode.ChildNodes.Item(cnode).InnerText
                     End If
                 Next cnode

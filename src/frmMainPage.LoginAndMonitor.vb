@@ -42,9 +42,9 @@ Partial Public Class frmMainPage
                 DS_Site_ID = ""
 
                 For x = 0 To DS_XML_Node.ChildNodes.Count() - 1
-                    Debug.Print(DS_XML_Node.ChildNodes.Item(x).Name.ToString & " - " & DS_XML_Node.ChildNodes.Item(x).InnerText)
+                    Debug.Print(DS_XML_Node.ChildNodes.Item(x).Name & " - " & DS_XML_Node.ChildNodes.Item(x).InnerText)
 
-                    If DS_XML_Node.ChildNodes.Item(x).Name.ToString = "Site_ID" Then DS_Site_ID = DS_XML_Node.ChildNodes.Item(x).InnerText
+                    If DS_XML_Node.ChildNodes.Item(x).Name = "Site_ID" Then DS_Site_ID = DS_XML_Node.ChildNodes.Item(x).InnerText
                     If DS_Site_ID = i_site_id.Text Then
                         Dim sql As String
 
@@ -317,21 +317,21 @@ Partial Public Class frmMainPage
                                 For Each DS_XML_Node In DS_Account
                                     Dim y As Integer
                                     For y = 0 To DS_XML_Node.ChildNodes.Count() - 1
-                                        If DS_XML_Node.ChildNodes.Item(y).Name.ToString = "Site_ID" Then DS_Site_ID = DS_XML_Node.ChildNodes.Item(y).InnerText
+                                        If DS_XML_Node.ChildNodes.Item(y).Name = "Site_ID" Then DS_Site_ID = DS_XML_Node.ChildNodes.Item(y).InnerText
                                         If DS_Site_ID = i_site_id.Text Then
-                                            If DS_XML_Node.ChildNodes.Item(y).Name.ToString = "Site_Name" Then
+                                            If DS_XML_Node.ChildNodes.Item(y).Name = "Site_Name" Then
                                                 DS_Site_Name = DS_XML_Node.ChildNodes.Item(y).InnerText
                                                 DS_Site_Name_sw = -1
                                             End If
-                                            If DS_XML_Node.ChildNodes.Item(y).Name.ToString = "User_ID" Then DS_XML_Node.ChildNodes.Item(y).InnerText = u_id
-                                            If DS_XML_Node.ChildNodes.Item(y).Name.ToString = "User_Password" Then DS_XML_Node.ChildNodes.Item(y).InnerText = u_pw
+                                            If DS_XML_Node.ChildNodes.Item(y).Name = "User_ID" Then DS_XML_Node.ChildNodes.Item(y).InnerText = u_id
+                                            If DS_XML_Node.ChildNodes.Item(y).Name = "User_Password" Then DS_XML_Node.ChildNodes.Item(y).InnerText = u_pw
                                         End If
                                     Next
 
                                     ' Now we need to verify that the record being updated has a site_name.
                                     DS_Site_Name_sw = 0
                                     For y = 0 To DS_XML_Node.ChildNodes.Count() - 1
-                                        If DS_XML_Node.ChildNodes.Item(y).Name.ToString = "Site_Name" Then
+                                        If DS_XML_Node.ChildNodes.Item(y).Name = "Site_Name" Then
                                             DS_Site_Name_sw = -1
                                             Exit For
                                         End If
@@ -534,7 +534,7 @@ Partial Public Class frmMainPage
 
         sql = sql & "from mdp_client_folder "
         sql = sql & "where site_id = '[SID]' "
-        sql = sql & "and computer_id = '" & Environment.MachineName.ToString & "' "
+        sql = sql & "and computer_id = '" & Environment.MachineName & "' "
         sql = sql & "and folder_type = 'DOCUMENT' "
         sql = sql & "and client_application in ('SPC','FSC') "
         sql = sql & "and " & random_and_for_query()

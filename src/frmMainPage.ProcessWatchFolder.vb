@@ -107,7 +107,7 @@ Partial Public Class frmMainPage
         sql_statement = sql_statement + "from mdp_client_folder "
         sql_statement = sql_statement + "where site_id = '[SID]' "
         sql_statement = sql_statement + "and folder_type = 'DOCUMENT' "
-        sql_statement = sql_statement + "and computer_id = '" + Environment.MachineName.ToString + "' "
+        sql_statement = sql_statement + "and computer_id = '" + Environment.MachineName + "' "
         sql_statement = sql_statement + "and client_application in ('FSC','SPC') "
         sql_statement = sql_statement + "and " & random_and_for_query()
         If log_sql_statements = -1 Then
@@ -282,7 +282,7 @@ Partial Public Class frmMainPage
                                                     For Each categoryNode As XmlNode In nodeList
                                                         meta_column = -1
                                                         For jj = 0 To categoryNode.ChildNodes.Count - 1
-                                                            Select Case LCase(categoryNode.ChildNodes.Item(jj).Name.ToString)
+                                                            Select Case LCase(categoryNode.ChildNodes.Item(jj).Name)
                                                                 Case "application"
                                                                     mdp_application = categoryNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(mdp_application, 1)
@@ -331,8 +331,8 @@ Partial Public Class frmMainPage
                                                                 Case "meta"
                                                                     meta_column = meta_column + 1
                                                                     For ii = 0 To categoryNode.ChildNodes.Item(jj).Attributes.Count - 1
-                                                                        xml_column = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Name.ToString
-                                                                        xml_column_value = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Value.ToString
+                                                                        xml_column = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Name
+                                                                        xml_column_value = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Value
                                                                         sanitize_data(xml_column_value, 1)
                                                                         Select Case LCase(xml_column)
                                                                             Case "displayname"
