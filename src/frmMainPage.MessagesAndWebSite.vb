@@ -30,13 +30,13 @@ Partial Public Class frmMainPage
                 Else
                     lockout = 0
                 End If
-                service_message = service_message & "SERVICE MESSAGE" & Chr(13) & Chr(10) & a_user_message & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+                service_message = service_message & "SERVICE MESSAGE" & vbCrLf & a_user_message & vbCrLf & vbCrLf
                 log_message = log_message & " - " & a_user_message
             Else
                 If service_message <> "" Then
-                    service_message = service_message & "_____________" & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+                    service_message = service_message & "_____________" & vbCrLf & vbCrLf
                 End If
-                service_message = service_message & a_user_message & Chr(13) & Chr(10)
+                service_message = service_message & a_user_message & vbCrLf
                 log_message = log_message & " - " & a_user_message
             End If
         Next
@@ -112,8 +112,8 @@ Partial Public Class frmMainPage
             ' display message
             If version_lockout = -1 Then
                 If Command() = "" Then
-                    a_software_message = "A New Software Version Is Now Available" & Chr(13) & Chr(10) & Chr(13) & Chr(10)
-                    a_software_message = a_software_message & "Version " & new_major & "." & new_minor & " is currently available for download on www.RalneTra.com." & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+                    a_software_message = "A New Software Version Is Now Available" & vbCrLf & vbCrLf
+                    a_software_message = a_software_message & "Version " & new_major & "." & new_minor & " is currently available for download on www.RalneTra.com." & vbCrLf & vbCrLf
                     If user_lockout = "Y" Then
                         lockout = -1
                         a_software_message = a_software_message & "You will not be able to log back in with this application until the new version is upgraded.  This is due to added functionality that requires the new version."
@@ -150,10 +150,10 @@ Partial Public Class frmMainPage
 
     Private Sub deactivate_license()
         b_deactivate.BackColor = button_background_updated
-        Dim result As Integer
+        Dim result As MsgBoxResult
         Dim my_account_id As String
-        result = MsgBox("Are you sure you want to deactivate this license?", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel + MsgBoxStyle.SystemModal, "Deactivate License")
-        If result = 6 Then
+        result = MsgBox("Are you sure you want to deactivate this license?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.SystemModal, "Deactivate License")
+        If result = MsgBoxResult.Yes Then
             Dim message_sql As String
             message_sql = "SELECT account_id,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
             message_sql = message_sql & "from mdp_site "
