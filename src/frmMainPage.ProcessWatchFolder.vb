@@ -31,7 +31,7 @@ Partial Public Class frmMainPage
         Dim counter As Integer
         Dim jj As Integer
         Dim ii As Integer
-        Dim meta_downup As Integer
+        Dim meta_index As Integer
         Dim category_column_ML As Integer
         Dim style_ML As Integer
         Dim list_ML As Integer
@@ -53,7 +53,7 @@ Partial Public Class frmMainPage
         Dim current_category As String
         Dim mdp_document_row_id As String
         Dim error_file_ind As Integer
-        Dim LBA_Ind As Integer
+        Dim site_document_ind As Integer
         Dim new_view_created As Integer
         Dim generated_date As String
         Dim watch_files As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
@@ -63,6 +63,7 @@ Partial Public Class frmMainPage
         Dim bDoConnect As Boolean
         Dim box_folder_exists As Integer
         Dim ftp_file_list As String
+        Dim document_folder As String
         Dim ftp_exists As Integer
         Dim ftp_file_name As String
 
@@ -119,11 +120,11 @@ Partial Public Class frmMainPage
             mdp_log(product_id + ", Process Watch Folder", "Document Folder Count at least one.")
             o_watch_folder_list.Items.Clear()
             For ML = 1 To webdata_rowcnt - 1
-                ftp_file_list = webdata_fields(ML, get_column_id("folder"))
-                mdp_log(product_id + ", Process Watch Folder", "Document Folder = " + ftp_file_list + ".")
-                If Directory.Exists(ftp_file_list) Then
-                    For Each foundFile As String In Directory.GetFiles(ftp_file_list)
-                        o_watch_folder_list.Items.Add(ftp_file_list)
+                document_folder = webdata_fields(ML, get_column_id("folder"))
+                mdp_log(product_id + ", Process Watch Folder", "Document Folder = " + document_folder + ".")
+                If Directory.Exists(document_folder) Then
+                    For Each foundFile As String In Directory.GetFiles(document_folder)
+                        o_watch_folder_list.Items.Add(document_folder)
                         Exit For
                     Next
                 End If
@@ -254,11 +255,11 @@ Partial Public Class frmMainPage
                                         o_status.Items.Add("Processing Document:  " + fi.Name)
                                         mdp_log(product_id + ", Process Watch Folder", "Processing Document = " + fi.Name + ".")
                                         o_status.Refresh()
-                                        LBA_Ind = 0
+                                        site_document_ind = 0
                                         If InStr(LCase(file_name), "@" + i_site_id.Text + "-") > 0 Then
-                                            LBA_Ind = -1
+                                            site_document_ind = -1
                                         End If
-                                        If LBA_Ind = -1 Then
+                                        If site_document_ind = -1 Then
                                             file_name = fi.Name + ".xml"
                                             If Dir(i_watch_folder.Text + "\" + LCase(GetFileNameWithoutExtension(file_name) + ".xml"), FileAttribute.Normal) = "" Then
                                                 temp_xml_file = GetFileName(fi.Name) + ".xml"
@@ -279,60 +280,60 @@ Partial Public Class frmMainPage
 
                                                     Dim nodeList As XmlNodeList = xmlDoc.GetElementsByTagName("Document")
 
-                                                    For Each categoryNode As XmlNode In nodeList
+                                                    For Each documentNode As XmlNode In nodeList
                                                         meta_column = -1
-                                                        For jj = 0 To categoryNode.ChildNodes.Count - 1
-                                                            Select Case LCase(categoryNode.ChildNodes.Item(jj).Name)
+                                                        For jj = 0 To documentNode.ChildNodes.Count - 1
+                                                            Select Case LCase(documentNode.ChildNodes.Item(jj).Name)
                                                                 Case "application"
-                                                                    mdp_application = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    mdp_application = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(mdp_application, 1)
                                                                 Case "site_id"
-                                                                    mdp_site_id = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    mdp_site_id = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(mdp_site_id, 1)
                                                                 Case "user_id"
-                                                                    mdp_user_id = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    mdp_user_id = documentNode.ChildNodes.Item(jj).InnerText
                                                                     mdp_user_id = RijndaelSimple.Decrypt(mdp_user_id, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
                                                                     sanitize_data(mdp_user_id, 3)
                                                                 Case "user_password"
-                                                                    mdp_user_password = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    mdp_user_password = documentNode.ChildNodes.Item(jj).InnerText
                                                                     mdp_user_password = RijndaelSimple.Decrypt(mdp_user_password, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
                                                                     sanitize_data(mdp_user_password, 1)
                                                                 Case "status"
-                                                                    document_status = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    document_status = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(document_status, 1)
                                                                 Case "approval_email_address"
-                                                                    approval_email_address = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    approval_email_address = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(approval_email_address, 3)
                                                                 Case "file_name"
-                                                                    file_name = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    file_name = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(file_name, 4)
                                                                 Case "source"
-                                                                    source_document_location = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    source_document_location = documentNode.ChildNodes.Item(jj).InnerText
                                                                     source_document_location = source_document_location.Replace("\", "_")
                                                                     sanitize_data(source_document_location, 1)
                                                                 Case "category"
-                                                                    category_name = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    category_name = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(category_name, 1)
                                                                 Case "process"
-                                                                    process_type = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    process_type = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(process_type, 1)
                                                                 Case "display_start"
-                                                                    document_display_start = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    document_display_start = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(document_display_start, 1)
                                                                 Case "display_end"
-                                                                    document_display_end = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    document_display_end = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(document_display_end, 1)
                                                                 Case "display"
-                                                                    document_display = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    document_display = documentNode.ChildNodes.Item(jj).InnerText
                                                                     sanitize_data(document_display, 1)
                                                                 Case "active"
                                                                     sanitize_data(document_active, 1)
-                                                                    document_active = categoryNode.ChildNodes.Item(jj).InnerText
+                                                                    document_active = documentNode.ChildNodes.Item(jj).InnerText
                                                                 Case "meta"
                                                                     meta_column = meta_column + 1
-                                                                    For ii = 0 To categoryNode.ChildNodes.Item(jj).Attributes.Count - 1
-                                                                        xml_column = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Name
-                                                                        xml_column_value = categoryNode.ChildNodes.Item(jj).Attributes.Item(ii).Value
+                                                                    For ii = 0 To documentNode.ChildNodes.Item(jj).Attributes.Count - 1
+                                                                        xml_column = documentNode.ChildNodes.Item(jj).Attributes.Item(ii).Name
+                                                                        xml_column_value = documentNode.ChildNodes.Item(jj).Attributes.Item(ii).Value
                                                                         sanitize_data(xml_column_value, 1)
                                                                         Select Case LCase(xml_column)
                                                                             Case "displayname"
@@ -791,10 +792,10 @@ Partial Public Class frmMainPage
                                                                     webdata.ShowDialog()
 
                                                                     mdp_log(product_id + ", Process Watch Folder", "Processing Meta Data.")
-                                                                    For meta_downup = 0 To meta_column
-                                                                        xml_column_name = file_column_name(meta_downup, 0)
-                                                                        xml_column_renamed = file_column_name(meta_downup, 1)
-                                                                        xml_column_value = file_column_name(meta_downup, 2)
+                                                                    For meta_index = 0 To meta_column
+                                                                        xml_column_name = file_column_name(meta_index, 0)
+                                                                        xml_column_renamed = file_column_name(meta_index, 1)
+                                                                        xml_column_value = file_column_name(meta_index, 2)
                                                                         If xml_column_renamed = "Title" Then
                                                                             If InStr(LCase(source_document_location), "http") > 0 Then
                                                                             Else
@@ -1742,10 +1743,10 @@ Partial Public Class frmMainPage
                                                                     webdata.ShowDialog()
 
                                                                     mdp_log(product_id + ", Process Watch Folder", "Location Check 022.")
-                                                                    For meta_downup = 0 To meta_column
-                                                                        xml_column_name = file_column_name(meta_downup, 0)
-                                                                        xml_column_renamed = file_column_name(meta_downup, 1)
-                                                                        xml_column_value = file_column_name(meta_downup, 2)
+                                                                    For meta_index = 0 To meta_column
+                                                                        xml_column_name = file_column_name(meta_index, 0)
+                                                                        xml_column_renamed = file_column_name(meta_index, 1)
+                                                                        xml_column_value = file_column_name(meta_index, 2)
                                                                         sql_statement = ""
                                                                         sql_statement = sql_statement + "select row_id,'[" + Microsoft.VisualBasic.Now + "]' as ROWDATE,'[ROWEND]' as ROWEND from mdp_document_meta where site_id = '[SID]' and file_name = '" + file_name + "' " + _
                                                                                                         "and column_name = '" + xml_column_renamed + "' " + _
