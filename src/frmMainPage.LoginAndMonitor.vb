@@ -85,7 +85,7 @@ Partial Public Class frmMainPage
 
         WatchFolderDialog.Description = "Select the Folder"
         WatchFolderDialog.ShowNewFolderButton = False
-        Dim rc As DialogResult = WatchFolderDialog.ShowDialog()
+        WatchFolderDialog.ShowDialog()
 
         If validate_folder_selection(WatchFolderDialog.SelectedPath) = True Then
             o_previous_watch_folder.Text = i_watch_folder.Text
@@ -273,7 +273,6 @@ Partial Public Class frmMainPage
                                 DS_XML.Load(Application.StartupPath & "\MDPDSconfig.xml")
 
                                 Dim main_node As XmlNode = DS_XML.DocumentElement
-                                Dim root_node As XmlNode = DS_XML.SelectSingleNode("Configuration")
 
                                 Dim xc_new_element As XmlElement
                                 Dim xe_siteid_node As XmlElement
@@ -308,7 +307,6 @@ Partial Public Class frmMainPage
 
                                 Dim DS_Account As XmlNodeList = DS_XML.GetElementsByTagName("Account")
 
-                                Dim new_root_node As XmlNode
                                 Dim DS_XML_Node As XmlNode
                                 Dim DS_Site_ID As String
                                 Dim DS_Site_Name As String
@@ -344,9 +342,7 @@ Partial Public Class frmMainPage
                                             xe_sitename_node = DS_XML.CreateElement("Site_Name")
                                             xe_sitename_node.InnerText = l_site_name.Text
 
-                                            ' Set the root node (document node) and find the relative node to insert
-                                            ' the new node.
-                                            new_root_node = DS_XML.DocumentElement
+                                            ' Find the relative node to insert the new node.
 
                                             DS_XML_Node.InsertAfter(xe_sitename_node, DS_XML_Node.ChildNodes.Item(DS_XML_Node.ChildNodes.Count() - 1))
                                         End If
@@ -526,7 +522,7 @@ Partial Public Class frmMainPage
 #Region " Count the Total Number of Files "
 
     Private Function count_files()
-        Dim q As Integer = 0
+        Dim file_count As Integer = 0
         Dim sql As String
         Dim folder_name As String
 
@@ -553,14 +549,14 @@ Partial Public Class frmMainPage
 
                 ' Get the total number of file in the folder.
                 For Each file As FileInfo In files
-                    q = q + 1
+                    file_count = file_count + 1
                 Next
             Catch
             End Try
         Next
 
         ' Return the document queue count.
-        Return q / 2
+        Return file_count / 2
     End Function
 
 #End Region
