@@ -89,8 +89,6 @@ Partial Public Class frmMainPage
             Dim new_minor As String
             Dim new_revision As String
             Dim version_lockout As Integer
-            message_sql = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND from mdp_user_message where site_id in ('SYSTEM','[SID]') and active = 'Y' and product_id = 'DSHUTTLE' and " & random_and_for_query()
-            message_sql = message_sql & " order by site_id desc"
             message_sql = "SELECT dbo.mdp_product.product_name, dbo.mdp_product.version_major, dbo.mdp_product.version_minor, dbo.mdp_product.version_revision, dbo.mdp_product.release_date, dbo.mdp_product.release_type, dbo.mdp_product.active,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
             message_sql = message_sql & "FROM dbo.mdp_user_message INNER JOIN dbo.mdp_product ON dbo.mdp_user_message.product_id = dbo.mdp_product.product_id "
             message_sql = message_sql & "WHERE     (dbo.mdp_product.product_id = 'DSHUTTLE') and (dbo.mdp_product.active = 'Y') and "
