@@ -16,7 +16,7 @@ Partial Public Class frmMainPage
         Dim ftp_type As String
         Dim ftp_path As String
         Dim storage_account_id As String
-        Dim box_file_list As String
+        Dim storage_file_list As String
         Dim xml_column_name As String
         Dim xml_column_renamed As String
         Dim xml_column_value As String
@@ -61,7 +61,7 @@ Partial Public Class frmMainPage
         'Ftp object being added 8/21/2012
         Dim objFTP As New Chilkat.Ftp2
         Dim bDoConnect As Boolean
-        Dim box_folder_exists As Integer
+        Dim storage_connected As Integer
         Dim ftp_file_list As String
         Dim document_folder As String
         Dim ftp_exists As Integer
@@ -172,7 +172,7 @@ Partial Public Class frmMainPage
                     End Select
                 Next
                 bDoConnect = False
-                box_folder_exists = 0
+                storage_connected = 0
                 Select Case ftp_type
                     Case "HOSTMONSTER"
                         bDoConnect = objFTP.UnlockComponent("CHILKAT_UNLOCK_CODE")
@@ -188,7 +188,7 @@ Partial Public Class frmMainPage
 
                             If objFTP.Connect() = True Then
                                 objFTP.ChangeRemoteDir(ftp_path)
-                                box_folder_exists = -1
+                                storage_connected = -1
                             End If
                         Else
                             mdp_log(product_id + ", Process Watch Folder", "INVALID REPOSITORY CONNECTION.")
@@ -212,7 +212,7 @@ Partial Public Class frmMainPage
                             For Each container_item As Rackspace.Cloudfiles.Container In storage_containers
                                 If container_item.Name = storage_container Then
                                     bDoConnect = True
-                                    box_folder_exists = -1
+                                    storage_connected = -1
                                     Exit For
                                 End If
                             Next
@@ -230,7 +230,7 @@ Partial Public Class frmMainPage
                         End If
                 End Select
 
-                If box_folder_exists = -1 Then
+                If storage_connected = -1 Then
                     For sLoop = 0 To o_watch_folder_list.Items.Count - 1
                         mdp_log(product_id + ", Process Watch Folder", "Folder to Process:  " & o_watch_folder_list.Items(sLoop))
                         For counter = 1 To 10
@@ -2537,7 +2537,7 @@ Partial Public Class frmMainPage
                         Case "HOSTMONSTER"
                             Dim file_name_list(100000) As String
                             ftp_file_list = objFTP.GetTextDirListing(storage_account_id)
-                            box_file_list = ""
+                            storage_file_list = ""
                             Try
                                 file_name_list = Split(ftp_file_list, vbCrLf)
                                 For list_ML = 1 To 99999
@@ -2547,7 +2547,7 @@ Partial Public Class frmMainPage
                                         Try
                                             ftp_file_list = file_name_list(list_ML).Substring(62)
                                             If ftp_file_list <> "." And ftp_file_list <> ".." Then
-                                                box_file_list = box_file_list + "'" + ftp_file_list + "',"
+                                                storage_file_list = storage_file_list + "'" + ftp_file_list + "',"
                                             End If
                                         Catch exx As Exception
 
@@ -2558,15 +2558,15 @@ Partial Public Class frmMainPage
                                 mdp_log(product_id + ", Process Watch Folder", "ERROR(10a):  " + ex.ToString + ".")
                             End Try
                             Try
-                                box_file_list = box_file_list.Substring(0, Len(box_file_list) - 1)
+                                storage_file_list = storage_file_list.Substring(0, Len(storage_file_list) - 1)
                             Catch ex As Exception
                                 mdp_log(product_id + ", Process Watch Folder", "ERROR(11):  " + ex.ToString + ".")
                             End Try
-                            box_file_list = box_file_list.Replace("'", "''")
+                            storage_file_list = storage_file_list.Replace("'", "''")
 
                             Threading.Thread.Sleep(500)
                             sql_statement = ""
-                            sql_statement = sql_statement + "update mdp_site set current_file_list = '" + box_file_list + "' where site_id = '[SID]' and " & random_and_for_query()
+                            sql_statement = sql_statement + "update mdp_site set current_file_list = '" + storage_file_list + "' where site_id = '[SID]' and " & random_and_for_query()
                             webdata_sql = sql_statement
                             webdata.ShowDialog()
                             objFTP.Disconnect()
@@ -2579,20 +2579,20 @@ Partial Public Class frmMainPage
                             Dim storage_cfcontainer As New CF_Container(storage_rackconnection, storage_cfclient, storage_container)
                             Dim storage_objectList As List(Of Dictionary(Of String, String)) = storage_cfcontainer.GetObjectList(True)
 
-                            box_file_list = ""
+                            storage_file_list = ""
                             For Each object_file As Dictionary(Of String, String) In storage_objectList
-                                box_file_list = box_file_list + "'" + object_file("name") + "',"
+                                storage_file_list = storage_file_list + "'" + object_file("name") + "',"
                             Next
                             Try
-                                box_file_list = box_file_list.Substring(0, Len(box_file_list) - 1)
+                                storage_file_list = storage_file_list.Substring(0, Len(storage_file_list) - 1)
                             Catch ex As Exception
                                 mdp_log(product_id + ", Process Watch Folder", "ERROR(12):  " + ex.ToString + ".")
                             End Try
-                            box_file_list = box_file_list.Replace("'", "''")
+                            storage_file_list = storage_file_list.Replace("'", "''")
 
                             Threading.Thread.Sleep(500)
                             sql_statement = ""
-                            sql_statement = sql_statement + "update mdp_site set current_file_list = '" + box_file_list + "' where site_id = '[SID]' and " & random_and_for_query()
+                            sql_statement = sql_statement + "update mdp_site set current_file_list = '" + storage_file_list + "' where site_id = '[SID]' and " & random_and_for_query()
                             webdata_sql = sql_statement
                             webdata.ShowDialog()
                     End Select
