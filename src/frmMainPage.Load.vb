@@ -4,7 +4,6 @@ Imports System.Xml.Serialization
 Imports System.Security.Cryptography
 
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
 #Region "Inline Declarations"
     '+

@@ -13,7 +13,6 @@ Imports System.Xml
 #End Region
 
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
 #Region " Variables used in more than one routine "
 

@@ -1,5 +1,4 @@
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
     Private Function user_message()
         Dim a_user_message As String

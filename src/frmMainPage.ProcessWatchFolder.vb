@@ -5,7 +5,6 @@ Imports System.Security.Cryptography
 Imports Rackspace.Cloudfiles
 
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
     Private Sub process_watch_folder()
         Dim file_column_name(100, 3) As String

@@ -1,6 +1,5 @@
 Imports System.IO
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
 
     Private Sub get_box_file_list()

@@ -1,5 +1,4 @@
 Partial Public Class frmMainPage
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Public fields that other classes can read and set directly.
